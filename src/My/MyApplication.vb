@@ -1,0 +1,23 @@
+Namespace My
+
+    Partial Friend Class MyApplication
+
+        Private Sub MyApplication_Startup(sender As Object, e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
+            ' Read before the culture is replaced below, so this keeps the system's original
+            ' culture.
+            Global.SMSampleApplication.Variable.defaultlang = System.Threading.Thread.CurrentThread.CurrentCulture.ToString()
+            Dim k As String
+            If My.Settings.Language = "AUTO" Then
+                k = Global.SMSampleApplication.Variable.defaultlang
+            Else
+                k = My.Settings.Language
+            End If
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(k)
+            ' Resource strings follow CurrentUICulture, so this makes them use the chosen
+            ' language.
+            System.Threading.Thread.CurrentThread.CurrentUICulture = System.Threading.Thread.CurrentThread.CurrentCulture
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,115 @@
+Imports System.IO.Ports
+
+Module SerialPort
+    Public d As System.IO.Ports.SerialPort
+
+
+    ''' <summary>
+    ''' Port settings that fail to apply return False without a message. Errors while opening are
+    ''' shown to the user.
+    ''' </summary>
+    Public Function SerialPor_Open(ByRef port As String, ByVal speed As Integer) As Boolean
+        Dim returnval As Boolean = False
+
+        d = New System.IO.Ports.SerialPort
+
+        Try
+            d.PortName = port
+            d.BaudRate = speed
+            d.RtsEnable = True
+            ' A write that is blocked for more than 1000 ms throws, and SerialPort_SendData
+            ' reports that as False.
+            d.WriteTimeout = 1000
+            ' ReadBufferSize can only be set before Open, which is why it is set here.
+            d.ReadBufferSize = 65536
+
+        Catch ex As Exception
+            Return False
+        End Try
+
+        Try
+            d.Open()
+            ' Drops any stale bytes so that the first read starts clean.
+            d.DiscardOutBuffer()
+            d.DiscardInBuffer()
+            returnval = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            returnval = False
+        End Try
+
+        Return returnval
+    End Function
+
+    Public Function SerialPort_Close() As Boolean
+        Dim returnval As Boolean = False
+        Try
+            d.Close()
+            returnval = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            returnval = False
+        End Try
+
+        Return returnval
+    End Function
+
+    Public Function SerialPort_SendData(ByVal snddata As String) As Boolean
+        Dim returnval As Boolean = False
+
+        Try
+            d.Write(snddata)
+            returnval = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            returnval = False
+        End Try
+
+        Return returnval
+    End Function
+
+    Public Function SerialPort_ReceiveData(ByRef rcvdata As String) As Boolean
+        Dim returnval As Boolean = False
+
+        Try
+            rcvdata = ""
+
+            ' Returns immediately with whatever has been buffered, which may be empty or only part
+            ' of a reply.
+            rcvdata = d.ReadExisting()
+            returnval = True
+
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            returnval = False
+        End Try
+
+        Return returnval
+    End Function
+
+    ''' <summary>
+    ''' Loops until exactly RecvLength bytes have arrived, so RecvData must hold at least that many
+    ''' bytes. No ReadTimeout is set, so Read waits indefinitely for the remaining bytes.
+    ''' </summary>
+    Public Function SerialPort_ReceiveData(ByRef RecvData As Byte(), ByVal RecvLength As Integer) As Boolean
+        Dim mRecvLen As Integer = RecvLength
+        Dim mIndex As Integer = 0
+        Dim mReadLen As Integer
+        Dim returnval As Boolean = True
+
+        Try
+            Do
+                mReadLen = d.Read(RecvData, mIndex, mRecvLen)
+                mIndex = mIndex + mReadLen
+                mRecvLen = mRecvLen - mReadLen
+            Loop While mIndex <> RecvLength
+
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            returnval = False
+        End Try
+
+        Return (returnval)
+    End Function
+
+End Module
