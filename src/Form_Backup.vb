@@ -55,7 +55,7 @@ Public Class Form_Backup
 
         ' For a model that is neither of these branches, the sequence and sweep boxes keep their
         ' designer default of checked and enabled.
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             Call InitSequenceset(m_MeassetPanel)
             Cbx_Sequence.Checked = True
             Cbx_Sequence.Enabled = True
@@ -66,7 +66,7 @@ Public Class Form_Backup
                 Cbx_Sweep.Checked = False
                 Cbx_Sweep.Enabled = False
             End If
-        ElseIf (Model = enumModel.AX_10M) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             Cbx_Sequence.Checked = False
             Cbx_Sequence.Enabled = False
             Cbx_Sweep.Checked = False
@@ -151,7 +151,7 @@ Public Class Form_Backup
             main = 0
         End If
 
-        If (Model = enumModel.AX_10M) Then
+        If (Model = _MODEL.SM7420) Then
             Flag_RangeAutoTimeout = False
             Flag_Sweep = False
             If main >= 1.02 Then
@@ -198,9 +198,9 @@ Public Class Form_Backup
     ''' ":VOLT? 4". Any other model adds nothing.
     ''' </summary>
     Private Sub ALL_ch(ByRef val As String, ByRef dic As Dictionary(Of String, String))
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             dic.Add(val, "")
-        ElseIf (Model = enumModel.AX_10M) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             For i = 1 To 4
                 dic.Add(val & " " & i.ValueToString("0"), "")
             Next
@@ -224,9 +224,9 @@ Public Class Form_Backup
         dic.Add(":AVER:COUN?", "")  '0
         dic.Add(":DISP:MODE?", "")  '0
 
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             dic.Add(":STOP:COND?", "")          '0
-        ElseIf (Model = enumModel.AX_10M) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             dic.Add(":CCH?", "")          '0
         End If
 
@@ -242,13 +242,13 @@ Public Class Form_Backup
         dic.Add(":CAL:AUTO?", "")   '0
         dic.Add(":CAL:TIME?", "")   '0
 
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             dic.Add(":VMOD?", "")          '0
             dic.Add(":VMOD:VOLT?", "")     '0
             dic.Add(":INT?", "")           '0
             dic.Add(":CHAR:LIM?", "")      '0
             dic.Add(":CHAR:LIM:CURR?", "") '0
-        ElseIf (Model = enumModel.AX_10M) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             'No Support 
         End If
 
@@ -276,9 +276,9 @@ Public Class Form_Backup
         Call ALL_ch(":CONT:STAT?", dic)      '0-11
         Call ALL_ch(":CONT:LIM?", dic)       '0-11
 
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             'No Support 
-        ElseIf (Model = enumModel.AX_10M) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             dic.Add(":CONT:SIGN?", "")  '0
         End If
 
@@ -312,11 +312,11 @@ Public Class Form_Backup
         dic.Add(":DISP:BACK?", "")
         dic.Add(":SYST:LFR?", "")
 
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             dic.Add(":VCH:STAT?", "")
             dic.Add(":VCH:LIM?", "")
             dic.Add(":DOUB?", "")
-        ElseIf (Model = enumModel.AX_10M) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             dic.Add(":DAO?", "")
         End If
 
@@ -442,7 +442,7 @@ Public Class Form_Backup
         Call GetValues(m_Elecset)
         Call ProgressUpdate(progress)   '6
         'SEQ系 SWEEP系
-        If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+        If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             Call GetValues(m_Sequenceset)
             Call ProgressUpdate(progress)   '7
             If (Flag_Sweep = True) Then
@@ -495,14 +495,14 @@ Public Class Form_Backup
             Call SetValues(m_Elecset)
             Call ProgressUpdate(progress)   '14
             'SEQ系 Sweep系 
-            If (Model = enumModel.AX_10B Or Model = enumModel.AX_10C) Then
+            If (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
                 Call SetValues(m_Sequenceset)
                 Call ProgressUpdate(progress)   '15
                 If (Flag_Sweep = True) Then
                     Call SetValues(m_Sweep)
                     Call ProgressUpdate(progress)   '16
                 End If
-            ElseIf (Model = enumModel.AX_10M) Then
+            ElseIf (Model = _MODEL.SM7420) Then
             End If
             'BASIC系(Sweepのため順番不可)
             Call SetValues(m_Basicset)

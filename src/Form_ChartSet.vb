@@ -19,11 +19,11 @@ Public Class Form_ChartSet
 
         ' MFCMU models get no changes here; their group boxes are set by Line_Setting. For E5270
         ' in timer or Enter-key mode, the titles are also left to Line_Setting.
-        If Variable.Model <> GlobalConst.MODEL_MFCMU Then
+        If Variable.Model <> _MODEL.OHTER Then
             If Form_MEAS.Rbtn_Timer.Checked = True Then
                 ' Outside E5270, timer mode allows only the Y1 trace to be edited; Y2 to Y4 are
                 ' disabled.
-                If Variable.Model <> GlobalConst.MODEL_E5270 Then
+                If Variable.Model <> _MODEL.SM7420 Then
                     Gbx_Y2Line.Enabled = False
                     ' Y2 takes the sweep title here even though its group is disabled.
                     Gbx_Y1Line.Text = My.Resources.Y1name_Interval & My.Resources.LineSetting
@@ -33,7 +33,7 @@ Public Class Form_ChartSet
                 End If
             ElseIf Form_MEAS.Rbtn_Enter_key.Checked = True Then
                 ' Enter-key mode follows the same rule as timer mode.
-                If Variable.Model <> GlobalConst.MODEL_E5270 Then
+                If Variable.Model <> _MODEL.SM7420 Then
                     Gbx_Y2Line.Enabled = False
                     Gbx_Y1Line.Text = My.Resources.Y1name_Interval & My.Resources.LineSetting
                     Gbx_Y2Line.Text = My.Resources.Y2name_Sweep & My.Resources.LineSetting
@@ -85,7 +85,7 @@ Public Class Form_ChartSet
     Public Sub Line_Setting()
         ' Only E5270 and MFCMU are handled; other models keep what Load set. Neither branch hides
         ' or disables a group.
-        If Variable.Model = GlobalConst.MODEL_E5270 Then    '5270Bなら４CH.
+        If Variable.Model = _MODEL.SM7420 Then    '5270Bなら４CH.
             Gbx_Y1Line.Text = My.Resources.Y1name_4CH & My.Resources.LineSetting
             Gbx_Y2Line.Text = My.Resources.Y2name_4CH & My.Resources.LineSetting
             Gbx_Y3Line.Text = My.Resources.Y3name_4CH & My.Resources.LineSetting
@@ -93,7 +93,7 @@ Public Class Form_ChartSet
             Gbx_Y3Line.Visible = True
             Gbx_Y4Line.Visible = True
             Gbx_Y2Line.Enabled = True
-        ElseIf Variable.Model = GlobalConst.MODEL_MFCMU Then    'MFCMUありなら2CH.
+        ElseIf Variable.Model = _MODEL.OHTER Then    'MFCMUありなら2CH.
             ' For MFCMU the titles are not touched; Y3 and Y4 are shown and Y2 is enabled.
             Gbx_Y3Line.Visible = True
             Gbx_Y4Line.Visible = True
@@ -275,7 +275,7 @@ Public Class Form_ChartSet
                 ' The colour goes to the chart at once, before OK, and is not undone if OK later
                 ' fails validation. The series name must already exist in Chart1.
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Sweep(GlobalConst.Y1)).Color = ColorDialog.Color
-            ElseIf Variable.Model = GlobalConst.MODEL_E5270 Then
+            ElseIf Variable.Model = _MODEL.SM7420 Then
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y1)).Color = ColorDialog.Color
             Else
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval(GlobalConst.Y1)).Color = ColorDialog.Color
@@ -304,7 +304,7 @@ Public Class Form_ChartSet
         If dialog = Windows.Forms.DialogResult.OK Then
             ' Y2 to Y4 pick by model only. E5270 uses the 4CH interval names, and every other
             ' model uses the sweep names, whatever the measurement mode.
-            If Variable.Model = GlobalConst.MODEL_E5270 Then
+            If Variable.Model = _MODEL.SM7420 Then
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y2)).Color = ColorDialog.Color
             Else
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Sweep(GlobalConst.Y2)).Color = ColorDialog.Color
@@ -330,7 +330,7 @@ Public Class Form_ChartSet
         dialog = ColorDialog.ShowDialog()
         'OK Button pushed, set new color.
         If dialog = Windows.Forms.DialogResult.OK Then
-            If Variable.Model = GlobalConst.MODEL_E5270 Then
+            If Variable.Model = _MODEL.SM7420 Then
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y3)).Color = ColorDialog.Color
             Else
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Sweep(GlobalConst.Y3)).Color = ColorDialog.Color
@@ -356,7 +356,7 @@ Public Class Form_ChartSet
         dialog = ColorDialog.ShowDialog()
         'OK Button pushed, set new color.
         If dialog = Windows.Forms.DialogResult.OK Then
-            If Variable.Model = GlobalConst.MODEL_E5270 Then
+            If Variable.Model = _MODEL.SM7420 Then
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y4)).Color = ColorDialog.Color
             Else
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Sweep(GlobalConst.Y4)).Color = ColorDialog.Color
@@ -441,7 +441,7 @@ Public Class Form_ChartSet
             End Select
         Else
             ' Outside sweep mode, Y1 uses the 4CH name only on E5270.
-            If Variable.Model = GlobalConst.MODEL_E5270 Then
+            If Variable.Model = _MODEL.SM7420 Then
                 Select Case Cbx_Y1_LineType.SelectedIndex
                     Case 0
                         Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y1)).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.NotSet
@@ -690,7 +690,7 @@ Public Class Form_ChartSet
         ' True when all four boxes are off, or when Y1 is off on an E5250 or B1500 in timer or
         ' Enter-key mode. The rule is tested on both checking and unchecking.
         If ((Cbx_Y1_Enable.Checked = False) And (Cbx_Y2_Enable.Checked = False) And (Cbx_Y3_Enable.Checked = False) And (Cbx_Y4_Enable.Checked = False)) _
-            Or ((Cbx_Y1_Enable.Checked = False) And ((Variable.Model = GlobalConst.MODEL_E5250) Or (Variable.Model = GlobalConst.MODEL_B1500)) _
+            Or ((Cbx_Y1_Enable.Checked = False) And ((Variable.Model = _MODEL.SM7110) Or (Variable.Model = _MODEL.SM7120)) _
             And ((Form_MEAS.Rbtn_Timer.Checked = True) Or (Form_MEAS.Rbtn_Enter_key.Checked = True))) Then
             Line_Enable = True
             ' The message is shown here, so the callers only restore the checkbox.

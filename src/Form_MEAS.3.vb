@@ -15,14 +15,14 @@ Partial Public Class Form_MEAS
         CheckCommandErr()
         CheckModel()
         ' Only these three models are synced. Any other model is put into not-connected mode.
-        If Variable.Model = Variable.UI_Type.Model_238_4200 Or Variable.Model = Variable.UI_Type.Model_428_4200 Or Variable.Model = Variable.UI_Type.Model_537_4200 Then
-            SetHeader(Variable.UI_Type.Model_SM)
+        If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Or Variable.Model = Variable._MODEL.SM7420 Then
+            SetHeader(Variable._OFF)
 
-            If Variable.Model = Variable.UI_Type.Model_238_4200 Or Variable.Model = Variable.UI_Type.Model_428_4200 Then
+            If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
                 Dim Description As String = My.Resources.MessageSyncSetting
                 MsgBox(Description, MsgBoxStyle.OkOnly)
                 SyncSMset()
-            ElseIf Variable.Model = Variable.UI_Type.Model_537_4200 Then
+            ElseIf Variable.Model = Variable._MODEL.SM7420 Then
                 Dim Description As String = My.Resources.MessageSyncSetting
                 MsgBox(Description, MsgBoxStyle.OkOnly)
                 SyncSMset()
@@ -41,7 +41,7 @@ Partial Public Class Form_MEAS
     ''' For the 537 model, the channel controls are synced before the voltage and range controls.
     ''' </summary>
     Public Sub SyncSMset()
-        If Variable.Model = Variable.UI_Type.Model_537_4200 Then
+        If Variable.Model = Variable._MODEL.SM7420 Then
             SyncSMsetChannel()
         End If
         SyncSMsetSub()
@@ -73,7 +73,7 @@ Partial Public Class Form_MEAS
 
         ' The 537 model disables the discharge setting and skips the sequence sync. Only the other
         ' models read those settings.
-        If Variable.Model = Variable.UI_Type.Model_537_4200 Then
+        If Variable.Model = Variable._MODEL.SM7420 Then
             Me.Cbx_Disc.Enabled = False
         Else
             Me.Cbx_Disc.Enabled = True
@@ -245,11 +245,11 @@ Partial Public Class Form_MEAS
         Me.flag_fileopen = False
 
         If Me.Rbtn_excelnew.Checked() Then
-            Me.flag_fileopen = OutputData.OpenStream(OutputData.OutputFormat.New_Excel)
+            Me.flag_fileopen = OutputData.OpenStream(_OUTPUT_SETTING.EXCEL_NEW_SHEET)
         ElseIf Me.Rbtn_excel.Checked() Then
-            Me.flag_fileopen = OutputData.OpenStream(OutputData.OutputFormat.Excel)
+            Me.flag_fileopen = OutputData.OpenStream(_OUTPUT_SETTING.EXCEL)
         ElseIf Me.Rbtn_csv.Checked() Then
-            Me.flag_fileopen = OutputData.OpenStream(OutputData.OutputFormat.csv)
+            Me.flag_fileopen = OutputData.OpenStream(_OUTPUT_SETTING.CSV)
         End If
 
         ' If no output format is selected or the stream fails to open, the run is stopped
@@ -318,7 +318,7 @@ Partial Public Class Form_MEAS
             Else
                 ' Outside sweep mode, ExecStart is called here only when the sequence is off or
                 ' the model is 537_4200.
-                If Cbx_Sequence.SelectedIndex = 0 Or Variable.Model = Variable.UI_Type.Model_537_4200 Then
+                If Cbx_Sequence.SelectedIndex = 0 Or Variable.Model = Variable._MODEL.SM7420 Then
                     ExecStart()
                 End If
             End If
@@ -329,10 +329,10 @@ Partial Public Class Form_MEAS
 
             ' Contact check and V check are read for the 238 and 428 models. The 537 model reads
             ' only the 4-channel contact check, so Vcheck is not updated for it.
-            If Variable.Model = Variable.UI_Type.Model_238_4200 Or Variable.Model = Variable.UI_Type.Model_428_4200 Then
+            If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
                 GetContactcheckState(Me.Contactcheck)
                 GetVCHeckSTATe(Me.Vcheck)
-            ElseIf Variable.Model = Variable.UI_Type.Model_537_4200 Then
+            ElseIf Variable.Model = Variable._MODEL.SM7420 Then
                 GetContactcheckState_4ch(Me.Contactcheck)
             End If
             Call Form_Chart.Drawing_Start()
@@ -477,7 +477,7 @@ Partial Public Class Form_MEAS
 
         OutputDate()
         OutputData.OutputStreamLine(str_data)
-        If Variable.Model = Variable.UI_Type.Model_238_4200 Or Variable.Model = Variable.UI_Type.Model_428_4200 Or Variable.Model = Variable.UI_Type.Model_537_4200 Then
+        If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Or Variable.Model = Variable._MODEL.SM7420 Then
             OutputSetting()
             OutputData.OutputStreamLine(str_data)
         End If
@@ -517,7 +517,7 @@ Partial Public Class Form_MEAS
         str_data = "Mode," & mode_name(Me.Cbx_mode.SelectedIndex) & ","
         OutputData.OutputStreamLine(str_data)
 
-        If Variable.Model = Variable.UI_Type.Model_537_4200 Then
+        If Variable.Model = Variable._MODEL.SM7420 Then
             OutputSetting_Volt_4ch()
         Else
             str_data = "Meas. voltage," & Me.Nud_Volt.Value.ValueToString("G") & ",V"
@@ -534,7 +534,7 @@ Partial Public Class Form_MEAS
             If Variable.Meas_Loop = True Then
                 OutputData.OutputStreamLine(str_data)
 
-                If Variable.Model = Variable.UI_Type.Model_537_4200 Then
+                If Variable.Model = Variable._MODEL.SM7420 Then
                     OutputSetting_Range_4ch()
                 Else
                     str_data = "Meas range,"

@@ -45,7 +45,7 @@ Partial Public Class Form_MEAS
 
         If flag_Start = True Then
 
-            If Cbx_Sequence.SelectedIndex = 0 Or Model = MODEL_SM7080 Then
+            If Cbx_Sequence.SelectedIndex = 0 Or Model = _MODEL.SM7420 Then
                 WriteDataAndLog("*TRG")
             Else
                 If is3000series = False Then
@@ -68,7 +68,7 @@ Partial Public Class Form_MEAS
             GetMeasure(Data1, is3000series)
 
             'Only SM7120 or SM7110
-            If Model = MODEL_SM7110 Or Model = MODEL_SM7120 Then
+            If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
                 ' Data2 stays "" on other models, and the sweep chart receives it as is.
                 GetVoltage(Data2)
             End If
@@ -87,7 +87,7 @@ Partial Public Class Form_MEAS
             PlotCount += 1
 
             'Model判別
-            If Model = MODEL_SM7110 Or Model = MODEL_SM7120 Then
+            If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
                 'SM712の場合
                 Judgment(DataCache(5), Contactcheck)
                 Judgment(DataCache(6), Vcheck)
@@ -243,9 +243,9 @@ Partial Public Class Form_MEAS
         Dim OutData As String = ""
         OutData = "DATE,TIME"
 
-        If Model = MODEL_SM7110 Or Model = MODEL_SM7120 Then
+        If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
             OutData = OutData & ",Voltage[V],V moni[V],Measurement value[" & ModeStr_unit(Cbx_mode.SelectedIndex) & "],Comparator,Contact Check,V Check"
-        ElseIf Model = MODEL_SM7080 Then
+        ElseIf Model = _MODEL.SM7420 Then
             For ch As Integer = 1 To 4
                 Dim chstr As String = "(CH" & ValueToString(ch, "0") & ")"
                 OutData = OutData & ",Measurement value[" & ModeStr_unit(Cbx_mode.SelectedIndex) & "]" & chstr & ",Comparator" & chstr & _
@@ -303,7 +303,7 @@ Partial Public Class Form_MEAS
 
     'Model別ボタンEnable/Disable制御
     Private Sub Mode_BtnEnableDisable()
-        If Model = MODEL_SM7110 Or Model = MODEL_SM7120 Then
+        If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
             '機種別、押せないボタンをDisable
 
             Gbx_Channel.Enabled = False
@@ -326,7 +326,7 @@ Partial Public Class Form_MEAS
                 Gbx_Sequence_measurement.Enabled = False
             End If
 
-        ElseIf (Model = MODEL_SM7080) Then
+        ElseIf (Model = _MODEL.SM7420) Then
             Gbx_Channel.Enabled = True
             Sweep_mode.Enabled = False
 
@@ -539,7 +539,7 @@ Partial Public Class Form_MEAS
         isOpen = False
         Form_Setting.ShowDialog()
 
-        If Model = MODEL_SM7080 Then
+        If Model = _MODEL.SM7420 Then
             SyncChannel()
             SyncSMsetSub()
         End If
@@ -683,7 +683,7 @@ Partial Public Class Form_MEAS
     Function GetMeasure(ByRef val As String, cmdexist As Boolean) As Boolean
         Dim Result As Boolean = False
 
-        If Model = MODEL_SM7080 Then
+        If Model = _MODEL.SM7420 Then
             Result = WriteReadDataAndLog(":MEAS:RES? 0,246", val, 999999999)
         Else
             If (Cbx_Sequence.SelectedIndex = 0) Or (cmdexist = False) Then
@@ -771,22 +771,22 @@ Partial Public Class Form_MEAS
 
         ' Field 1 of the *IDN? reply picks the model and voltage limit: 1000, 2000 or 5000. Field
         ' 3 becomes VersionMain, which TrgMeas parses. The reply needs at least 4 fields.
-        If Data_Division(1) = ModelStr(MODEL_SM7110) Then
-            Model = MODEL_SM7110
+        If Data_Division(1) = ModelStr(_MODEL.SM7110) Then
+            Model = _MODEL.SM7110
             Lbl_Device_ID.Text = Data
             Nud_Volt.Maximum = 1000
-        ElseIf Data_Division(1) = ModelStr(MODEL_SM7120) Then
-            Model = MODEL_SM7120
+        ElseIf Data_Division(1) = ModelStr(_MODEL.SM7120) Then
+            Model = _MODEL.SM7120
             Lbl_Device_ID.Text = Data
             Nud_Volt.Maximum = 2000
-        ElseIf Data_Division(1) = ModelStr(MODEL_SM7080) Then
-            Model = MODEL_SM7080
+        ElseIf Data_Division(1) = ModelStr(_MODEL.SM7420) Then
+            Model = _MODEL.SM7420
             Lbl_Device_ID.Text = Data
             Nud_Volt.Maximum = 5000
 
             Form_ChartSet.Line_Setting()
         Else
-            Model = MODEL_OFFLINE
+            Model = _MODEL.OHTER
             Nud_Volt.Maximum = 2000
 
             Form_ChartSet.Line_Setting()
@@ -806,7 +806,7 @@ Partial Public Class Form_MEAS
     End Sub
 
     Public Sub Convert4chCommand(ByRef cmd() As String, syncheck As Boolean)
-        If Model = MODEL_SM7080 Then
+        If Model = _MODEL.SM7420 Then
             Dim tmpsendcmd(cmd.Length) As String
             tmpsendcmd(0) = cmd(0)
             ' On SM7080 a channel argument is inserted after the command name. For example,
@@ -837,7 +837,7 @@ Partial Public Class Form_MEAS
 
     Public Sub Convert4chQuery(ByRef val As String)
         '余分なデータを除く
-        If Model = MODEL_SM7080 Then
+        If Model = _MODEL.SM7420 Then
             ' Drops the first two characters of an SM7080 reply. A reply shorter than 2 characters
             ' throws.
             val = val.Substring(2)

@@ -183,7 +183,7 @@ Partial Public Class Form_MEAS
         Dim isSuccess As Boolean = False
         Dim val As String = ""
         isSuccess = GetSequence(val)
-        For i = 1 To AverageStr.Length
+        For i = 1 To OnOffStr.Length
             If val = OnOffStr(i - 1) Then
                 Cbx_Sequence.SelectedIndex = i - 1
                 Exit For
