@@ -75,8 +75,11 @@ Module SerialPort
             rcvdata = ""
 
             ' Returns immediately with whatever has been buffered, which may be empty or only part
-            ' of a reply.
-            rcvdata = d.ReadExisting()
+            ' of a reply. Mono's ReadExisting waits for data when nothing is buffered, so it is
+            ' called only when something is.
+            If d.BytesToRead > 0 Then
+                rcvdata = d.ReadExisting()
+            End If
             returnval = True
 
         Catch ex As Exception
