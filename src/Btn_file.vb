@@ -181,7 +181,7 @@ Public Class Btn_file
         ' The first line must be a "#BRILAVEL" header whose second field names the model that
         ' matches Variable.Model (0, 1 or 2). For any other file, no command is sent, the error
         ' message is shown and flag_err_file stops the completion message.
-        If sp_str(0) = "#BRILAVEL" And ((sp_str(1) = "SM7420" And Variable.Model = 2) Or _
+        If sp_str(0) = "#BRILAVEL" AndAlso ((sp_str(1) = "SM7420" And Variable.Model = 2) Or _
                                      (sp_str(1) = "SM7110" And Variable.Model = 0) Or _
                                      (sp_str(1) = "SM7120" And Variable.Model = 1)) Then
             ' Before the panel section overwrites everything, take snapshots of the current group
@@ -385,8 +385,8 @@ Public Class Btn_file
 
     ''' <summary>
     ''' cmd is expected as "header argument". With fewer than two space-separated parts nothing is
-    ''' sent. If the reply contains OFF, only NORMal or SEQuence modes are sent. Any other reply,
-    ''' including an empty one, lets only SWPList or SWPNorm through.
+    ''' sent. If the reply contains OFF, only NORMAL or SEQUENCE modes are sent. Any other reply,
+    ''' including an empty one, lets only SWPLIST or SWPNORM through.
     ''' </summary>
     Private Sub CheckSweepMode(ByRef cmd As String)
 
@@ -397,13 +397,13 @@ Public Class Btn_file
         If sp_str.Count >= 2 Then
             Call Form_MEAS.WriteReadDataAndLog(":SWE:STAT?", readLine, 60000L, True)
             If readLine.IndexOf("OFF") >= 0 Then
-                If sp_str(1).IndexOf("NORMal") >= 0 Or _
-                   sp_str(1).IndexOf("SEQuence") >= 0 Then
+                If sp_str(1).IndexOf("NORMAL") >= 0 Or _
+                   sp_str(1).IndexOf("SEQUENCE") >= 0 Then
                     Call Form_MEAS.WriteDataAndLog(cmd)
                 End If
             Else
-                If sp_str(1).IndexOf("SWPList") >= 0 Or _
-                    sp_str(1).IndexOf("SWPNorm") >= 0 Then
+                If sp_str(1).IndexOf("SWPLIST") >= 0 Or _
+                    sp_str(1).IndexOf("SWPNORM") >= 0 Then
                     Call Form_MEAS.WriteDataAndLog(cmd)
                 End If
             End If

@@ -255,14 +255,14 @@ Public Class Form_ChartList
         Try
             stream = New StreamReader(select_file, System.Text.Encoding.GetEncoding("shift_jis"))
 
-            ' The text is split on CR only. Pieces that are not numeric, such as the empty piece
-            ' after the final line break, are skipped, and numbering counts only the accepted
-            ' lines.
+            ' The text is split on CR only, and each piece is trimmed of the LF that follows the CR.
+            ' Pieces that are not numeric, such as the empty piece after the final line break, are
+            ' skipped, and numbering counts only the accepted lines.
             msg = stream.ReadToEnd().Split(ControlChars.Cr)
             DataGridViewPlus1.Rows.Clear()
             For j As Integer = 0 To msg.Count - 1
                 If IsNumeric(msg(j)) Then
-                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), msg(j))
+                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), msg(j).Trim())
                     i += 1
                 End If
             Next

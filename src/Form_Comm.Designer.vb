@@ -22,6 +22,7 @@ Partial Class Form_Comm
         Me.Btn_Send = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Tbx_Reply = New System.Windows.Forms.TextBox()
+        Me.Btn_Close = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Label1
@@ -62,15 +63,27 @@ Partial Class Form_Comm
         Me.Tbx_Reply.Size = New System.Drawing.Size(345, 20)
         Me.Tbx_Reply.TabIndex = 2
         '
+        'Btn_Close
+        '
+        Me.Btn_Close.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Btn_Close.Location = New System.Drawing.Point(350, 72)
+        Me.Btn_Close.Name = "Btn_Close"
+        Me.Btn_Close.Size = New System.Drawing.Size(75, 23)
+        Me.Btn_Close.TabIndex = 3
+        Me.Btn_Close.Text = "Close"
+        Me.Btn_Close.UseVisualStyleBackColor = True
+        '
         'Form_Comm
         '
         Me.AcceptButton = Me.Btn_Send
-        Me.ClientSize = New System.Drawing.Size(440, 76)
+        Me.CancelButton = Me.Btn_Close
+        Me.ClientSize = New System.Drawing.Size(440, 106)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Tbx_Command)
         Me.Controls.Add(Me.Btn_Send)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Tbx_Reply)
+        Me.Controls.Add(Me.Btn_Close)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -87,4 +100,5 @@ Partial Class Form_Comm
     Friend WithEvents Btn_Send As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Tbx_Reply As System.Windows.Forms.TextBox
+    Friend WithEvents Btn_Close As System.Windows.Forms.Button
 End Class

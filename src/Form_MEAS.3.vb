@@ -229,8 +229,9 @@ Partial Public Class Form_MEAS
 
     Private Sub Btn_Stop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Stop.Click
         ' The button is disabled while StopMeasure shows its modal messages, so a second click
-        ' cannot start another stop.
+        ' cannot start another stop. A run stopped by hand ends with the abort message.
         Me.Btn_Stop.Enabled = False
+        Me.flag_meascheck = False
         StopMeasure()
         Me.Btn_Stop.Enabled = True
     End Sub

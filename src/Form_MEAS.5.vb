@@ -713,7 +713,9 @@ Partial Public Class Form_MEAS
             If outdata_Queue.Count = 0 Then
                 If Meas_Loop Then
                     Continue While
-                Else
+                ElseIf outdata_Queue.Count = 0 Then
+                    ' Looked at again once the run has ended, so a row queued just before the end
+                    ' is still written.
                     Exit While
                 End If
             End If

@@ -1017,7 +1017,7 @@ Partial Public Class Form_Setting
             If ret = True Then
                 ' This is done before both screens reload, so they read the meter after this
                 ' change.
-                Me.SetTrigger(1) ' set TRIG as INT
+                Me.SetTrigger(0) ' set TRIG as INT
                 Me.SyncSMset()
                 Form_MEAS.SyncSMset()
 

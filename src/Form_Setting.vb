@@ -224,6 +224,8 @@ Partial Public Class Form_Setting
         AddHandler Nud_EomModeTime.ValueChanged, AddressOf Nud_EomModeTime_ValueChanged
         ''Enable trigger filter time
         Call EnableTrigFilterTime()
+        ''Enable EOM pulse width
+        Call EnableEomModeTime()
 
     End Sub
 

@@ -118,6 +118,7 @@ Module Instrument
                 If args.Length <> If(Is4ch(), 2, 1) Then Throw New ArgumentException(cmd)
                 Dim mask As Integer = CInt(Canon("%0:255", args.Last()))
                 Dim chs() As Integer = Channels(If(Is4ch(), CInt(Canon("%0:4", args(0))), 1))
+                If cmd = "SEQuence:MEASure?" Then Trigger()
                 WaitReading()
                 Return String.Join(",", chs.Select(Function(c) Fields(c, mask)))
             Case "MEASure?", "MEASure:MONItor?"
@@ -174,11 +175,15 @@ Module Instrument
         Return If(Is4ch(), {1, 2, 3, 4}, {1})
     End Function
 
-    ' A reading starts: it is done after a time set by the speed (tens of ms) and the delay.
+    ' A reading starts: it is done after a time set by the speed (tens of ms) and the delay; with the
+    ' sequence on, after discharge 1, charge and measurement of the chosen sequence (:SEQ:MEAS? runs it).
     Sub Trigger()
         Dim ms() As Integer = {10, 20, 40, 80, 160}
         Count += 1
         ReadyAt = Date.Now.AddMilliseconds(ms(Array.IndexOf(Rows("SPEEd")(2).Split("|"c), Value("SPEEd"))) + D(Value("DELay")) * 1000)
+        If Value("SEQuence:STATe") = "ON" Then
+            ReadyAt = Date.Now.AddSeconds(Value("SEQuence:TIME", 0, Value("SEQuence:NUMBer")).Split(","c).Take(3).Sum(Function(t) D(t)))
+        End If
     End Sub
 
     ' The simulated fixture: cable of 1.1 to 1.4 m (10 pF/m) and a specimen of 21 to 24 pF a channel.

@@ -3,6 +3,7 @@
 '   flags      c = one value a channel on the SM7420 (first argument 0-4, 0 = all channels)
 '              k = the first argument selects which entry (":SEQ:TIME? 3", ":COMP:BEEP? HI")
 '              m = one value a measurement mode        1 / 4 = SM7110/SM7120 only / SM7420 only
+'                  (a panel holds the value of its own mode)
 '              s = not held in a panel                  x = kept by :RES NORMAL
 '   arguments  one word an argument: A|B/b (choices, /b an accepted short form), #min:max (number,
 '              max V = the model's voltage limit), %min:max (whole number), ~ (comparator limit:
@@ -187,13 +188,20 @@ Module Settings
         If kind = "SYSTEM" Then Panels.Clear()
     End Sub
 
+    ' Whether a setting belongs to a panel of the given measurement mode.
+    Function InPanel(ByVal key As String, ByVal mode As String) As Boolean
+        Return Not Flags(key).Contains("s") AndAlso (Not Flags(key).Contains("m") OrElse key.Split("|"c)(2) = mode)
+    End Function
+
     Public Sub SavePanel(ByVal n As String)
-        Panels(n) = Store.Where(Function(kv) Not Flags(kv.Key).Contains("s")).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)
+        Panels(n) = Store.Where(Function(kv) InPanel(kv.Key, Value("MEASure:MODE"))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)
     End Sub
 
     Public Sub LoadPanel(ByVal n As String)
         Dim panel As Dictionary(Of String, String) = Panels(n)
-        For Each k As String In Store.Keys.Where(Function(x) Not Flags(x).Contains("s")).ToList()
+        Dim mode As String = Nothing
+        If Not panel.TryGetValue(StoreKey("MEASure:MODE", 0, ""), mode) Then mode = Rows("MEASure:MODE")(3)
+        For Each k As String In Store.Keys.Where(Function(x) InPanel(x, mode)).ToList()
             Store.Remove(k)
         Next
         For Each kv In panel

@@ -1,0 +1,313 @@
+Imports System.Data
+Imports System.Drawing
+Imports System.Runtime.ExceptionServices
+Imports System.Windows.Forms.DataVisualization.Charting
+Imports Res = SMSampleApplication.My.Resources.Resources
+
+''' <summary>
+''' J21 (chart window) and J22 (graph settings) through Form_Chart and Form_ChartSet, with the
+''' readings handed to ChartDataManager as Form_MEAS hands them.
+''' </summary>
+Public Class ChartTests
+    Implements IDisposable
+
+    Private Shared ReadOnly Settings As SMSampleApplication.My.MySettings = SMSampleApplication.My.MySettings.Default
+
+    Public Sub New()
+        Variable.defaultlang = "en-US"
+    End Sub
+
+    ''' <summary>Drops the choices a test made, as a program that never saved them.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Settings.Reload()
+        Variable.Model = Variable._MODEL.OHTER
+        Variable.Meas_Loop = False
+        Variable.flag_Start = False
+    End Sub
+
+    ''' <summary>
+    ''' Answers the colour and file dialogs that open on the test's thread: the file dialog gets
+    ''' FileName and the file type at TypeIndex, then each is closed with OK or Save.
+    ''' </summary>
+    Private Class CommonDialogs
+        Implements IDisposable
+
+        Public FileName As String = ""
+        Public TypeIndex As Integer = 0
+        Private ReadOnly m_Timer As New Timer With {.Interval = 50}
+
+        Public Sub New()
+            AddHandler m_Timer.Tick, AddressOf Tick
+            m_Timer.Start()
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+            For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
+                If f.GetType().Name <> "DialogForm" OrElse f.IsDisposed OrElse Not f.Visible Then Continue For
+                Dim combos = f.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).ToList()
+                If combos.Count = 2 Then
+                    combos.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = TypeIndex
+                    combos.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+                End If
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK" OrElse b.Text = "Save").PerformClick()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_Timer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub Pump(ByVal ms As Integer, Optional ByVal until As Func(Of Boolean) = Nothing)
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Do While sw.ElapsedMilliseconds < ms AndAlso (until Is Nothing OrElse Not until())
+            System.Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Does what the user does in the modal window once it is shown (open shows it), then
+    ''' closes it if it is still open; a failure inside is thrown after the window is gone.
+    ''' </summary>
+    Private Shared Sub WhileShown(ByVal dialog As Form, ByVal open As Action, ByVal actions As Action)
+        Dim failure As Exception = Nothing
+        Dim handler As EventHandler = Sub()
+                                          Try
+                                              actions()
+                                          Catch ex As Exception
+                                              failure = ex
+                                          End Try
+                                          If dialog.Visible Then dialog.Close()
+                                      End Sub
+        AddHandler dialog.Shown, handler
+        open()
+        RemoveHandler dialog.Shown, handler
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    Private Shared Function Rows() As DataRowCollection
+        Return DirectCast(Forms.Form_Chart.Chart1.DataSource, DataSet).Tables(0).Rows
+    End Function
+
+    ''' <summary>
+    ''' A first start of the program's chart side: the default settings (not what another test saved),
+    ''' no windows, no run.
+    ''' </summary>
+    Private Shared Sub Start(ByVal model As Integer)
+        For Each p As System.Configuration.SettingsProperty In Settings.Properties
+            Settings(p.Name) = ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
+        Next
+        Forms.Form_Chart = Nothing
+        Forms.Form_ChartSet = Nothing
+        Forms.Form_MEAS = Nothing
+        Variable.Model = model
+        Variable.Meas_Loop = False
+        Variable.flag_Start = False
+        Forms.Form_MEAS.Rbtn_Timer.Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub J21_TimerRunDrawsLive_StopFreezes_StartResumes_AutoScale_SaveImage()
+        Dim image As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".png")
+        Using boxes As New MessageBoxes(), dialogs As New CommonDialogs With {.FileName = image, .TypeIndex = 3}
+            Start(Variable._MODEL.SM7110)
+            Dim c As Form_Chart = Forms.Form_Chart
+            c.Show()
+            ' The run as StartMeasure and SaveData drive the chart.
+            Variable.flag_Start = True
+            Variable.Meas_Loop = True
+            c.ChartDataClear()
+            c.Drawing_Start()
+            Try
+                c.ChartDataManager("1.0E+9", 0)
+                c.ChartDataManager("2.0E+9", 1)
+                Pump(3000, Function() Rows().Count = 2)
+                Assert.Equal(2, Rows().Count)
+                Assert.Equal(2.0, Rows()(1)(0))
+                Assert.Equal(2000000000.0, Rows()(1)(1))
+
+                c.Btn_stop.PerformClick()
+                Pump(400)
+                c.ChartDataManager("3.0E+9", 2)
+                Pump(700)
+                Assert.Equal(2, Rows().Count)
+                Assert.Equal("No drawing", c.Lbl_DrawingTime.Text)
+
+                c.Btn_Start.PerformClick()
+                Pump(3000, Function() Rows().Count = 3)
+                Assert.Equal(3, Rows().Count)
+            Finally
+                Variable.Meas_Loop = False
+                Variable.flag_Start = False
+                Pump(600)
+            End Try
+
+            Forms.Form_ChartSet.Cbx_X_MAXMIN.SelectedIndex = 1
+            Forms.Form_ChartSet.Cbx_Y_MAXMIN.SelectedIndex = 1
+            c.chart()
+            Assert.False(Double.IsNaN(c.Chart1.ChartAreas(0).AxisX.Maximum))
+            c.Btn_AutoScale.PerformClick()
+            For Each axis As Axis In {c.Chart1.ChartAreas(0).AxisX, c.Chart1.ChartAreas(0).AxisY}
+                Assert.True(Double.IsNaN(axis.Minimum) AndAlso Double.IsNaN(axis.Maximum))
+            Next
+
+            c.Btn_Save.PerformClick()
+            Using saved As New Bitmap(image)
+                Assert.Equal(Imaging.ImageFormat.Png.Guid, saved.RawFormat.Guid)
+                Dim line As Integer = Settings.Y1_color.ToArgb()
+                Assert.Contains(Enumerable.Range(0, saved.Width * saved.Height), _
+                                Function(i) saved.GetPixel(i Mod saved.Width, i \ saved.Width).ToArgb() = line)
+            End Using
+            File.Delete(image)
+            Assert.Empty(boxes.Texts)
+            Forms.Form_Chart = Nothing
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J22_GraphSetOkRedrawsScaleRangeColourLineTypeAndVisibility_AndTheyStayAfterARestart()
+        Using boxes As New MessageBoxes(), dialogs As New CommonDialogs()
+            Start(Variable._MODEL.SM7420)
+            Forms.Form_Chart.Show()
+            For i As Integer = 0 To 19
+                Forms.Form_Chart.ChartDataManager_4ch({"1E+9", "2E+9", "3E+9", "4E+9"}, i)
+            Next
+            Dim s As Form_ChartSet = Forms.Form_ChartSet
+            Dim closedByOk As Boolean = False
+            Dim check As Action = Sub()
+                                      Dim chart As Chart = Forms.Form_Chart.Chart1
+                                      Assert.True(chart.ChartAreas(0).AxisY.IsLogarithmic)
+                                      Assert.False(chart.ChartAreas(0).AxisX.IsLogarithmic)
+                                      Assert.Equal({5.0, 15.0}, {chart.ChartAreas(0).AxisX.Minimum, chart.ChartAreas(0).AxisX.Maximum})
+                                      Assert.True(Double.IsNaN(chart.ChartAreas(0).AxisY.Minimum))
+                                      Assert.Equal(Color.Magenta.ToArgb(), chart.Series("Measured Value(CH2)").Color.ToArgb())
+                                      Assert.Equal(ChartDashStyle.Dot, chart.Series("Measured Value(CH2)").BorderDashStyle)
+                                      Assert.Equal({True, True, False, True}, _
+                                                   {1, 2, 3, 4}.Select(Function(k) chart.Series("Measured Value(CH" & k & ")").Enabled).ToArray())
+                                  End Sub
+            WhileShown(s, AddressOf Forms.Form_Chart.GraphSetToolStripMenuItem.PerformClick,
+                       Sub()
+                           s.Cbx_Y_scale.SelectedIndex = 1
+                           s.Cbx_X_MAXMIN.SelectedIndex = 1
+                           s.Text_X_MIN.Text = "5"
+                           s.Text_X_MAX.Text = "15"
+                           s.ColorDialog.Color = Color.Magenta
+                           s.Btn_Y2_color.PerformClick()
+                           s.Cbx_Y2_LineType.SelectedIndex = 4
+                           s.Cbx_Y3_Enable.Checked = False
+                           s.Btn_OK.PerformClick()
+                           closedByOk = Not s.Visible
+                       End Sub)
+            Assert.True(closedByOk)
+            check()
+
+            ' A restart: a new chart window restores the saved choices and draws with them.
+            Forms.Form_Chart = Nothing
+            Forms.Form_ChartSet = Nothing
+            Forms.Form_Chart.Show()
+            Forms.Form_Chart.ChartDataManager_4ch({"1E+9", "2E+9", "3E+9", "4E+9"}, 0)
+            Forms.Form_Chart.chart()
+            check()
+            Assert.Empty(boxes.Texts)
+            Forms.Form_Chart = Nothing
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Each refused OK shows its own message and leaves the dialog open with the input; the next
+    ''' OK starts with no error left over, so the corrected input is applied.
+    ''' </summary>
+    <Fact>
+    Public Sub GraphSetOk_RefusesNonNumericMinAboveMaxAndZeroOnLog_ThenAppliesTheCorrection()
+        Using boxes As New MessageBoxes()
+            Start(Variable._MODEL.SM7110)
+            Forms.Form_Chart.Show()
+            Forms.Form_Chart.ChartDataManager("1E+9", 0)
+            Dim s As Form_ChartSet = Forms.Form_ChartSet
+            Dim openAfter As New List(Of Boolean)
+            WhileShown(s, AddressOf Forms.Form_Chart.GraphSetToolStripMenuItem.PerformClick,
+                       Sub()
+                           s.Cbx_X_MAXMIN.SelectedIndex = 1
+                           s.Text_X_MIN.Text = "5"
+                           s.Text_X_MAX.Text = "abc"
+                           s.Btn_OK.PerformClick()
+                           openAfter.Add(s.Visible)
+                           s.Text_X_MIN.Text = "15"
+                           s.Text_X_MAX.Text = "5"
+                           s.Btn_OK.PerformClick()
+                           openAfter.Add(s.Visible)
+                           s.Text_X_MIN.Text = "5"
+                           s.Text_X_MAX.Text = "15"
+                           s.Cbx_Y_scale.SelectedIndex = 1
+                           s.Cbx_Y_MAXMIN.SelectedIndex = 1
+                           s.Text_Y_MIN.Text = "0"
+                           s.Text_Y_MAX.Text = "1E+10"
+                           s.Btn_OK.PerformClick()
+                           openAfter.Add(s.Visible)
+                           s.Text_Y_MIN.Text = "1E+8"
+                           s.Btn_OK.PerformClick()
+                           openAfter.Add(s.Visible)
+                       End Sub)
+            Assert.Equal({Res.ErrX_MAX, Res.Err_MAXMIN, Res.Err_LOG_0}, boxes.Texts)
+            Assert.Equal({True, True, True, False}, openAfter)
+            Dim area As ChartArea = Forms.Form_Chart.Chart1.ChartAreas(0)
+            Assert.Equal({5.0, 15.0, 100000000.0, 10000000000.0}, {area.AxisX.Minimum, area.AxisX.Maximum, area.AxisY.Minimum, area.AxisY.Maximum})
+            Assert.True(area.AxisY.IsLogarithmic)
+            Forms.Form_Chart = Nothing
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Skip_GraphMenuShowsThePreviewChart()
+        Using boxes As New MessageBoxes()
+            Start(Variable._MODEL.OHTER)
+            Dim previewRows As Integer = -1
+            Dim shown As String() = {}
+            Forms.Form_Main.Show()
+            WhileShown(Forms.Form_MEAS, AddressOf Forms.Form_Main.Btn_Skip.PerformClick,
+                       Sub()
+                           Forms.Form_MEAS.GraphToolStripMenuItem.PerformClick()
+                           previewRows = Rows().Count
+                           shown = Forms.Form_Chart.columnName_Interval.Skip(1).Where(Function(n) Forms.Form_Chart.Chart1.Series(n).Enabled).ToArray()
+                       End Sub)
+            Assert.Equal(10, previewRows)
+            Assert.Equal({"Measured Value"}, shown)
+            Forms.Form_Main = Nothing
+            Forms.Form_Chart = Nothing
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChartDataManager_KeepsTheLatest45001ReadingsInOrder()
+        Start(Variable._MODEL.SM7110)
+        For i As Integer = 0 To 45001
+            Forms.Form_Chart.ChartDataManager(CStr(i), i)
+        Next
+        Forms.Form_Chart.chart()
+        Assert.Equal(45001, Rows().Count)
+        Assert.Equal({2.0, 1.0}, Rows()(0).ItemArray.Take(2).Select(Function(v) CDbl(v)).ToArray())
+        Assert.Equal({45002.0, 45001.0}, Rows()(45000).ItemArray.Take(2).Select(Function(v) CDbl(v)).ToArray())
+        Forms.Form_Chart = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub WhileMeasuring_SaveWithDrawingOnAndClosingTheChartAreRefused()
+        Using boxes As New MessageBoxes(), dialogs As New CommonDialogs With {.FileName = Path.GetTempFileName()}
+            Start(Variable._MODEL.SM7110)
+            Forms.Form_Chart.Show()
+            Variable.flag_Start = True
+            Try
+                Forms.Form_Chart.Btn_Save.PerformClick()
+                Forms.Form_Chart.Close()
+                Pump(300)
+                Assert.Equal({Res.ErrSave, Res.ErrClose}, boxes.Texts)
+                Assert.True(Forms.Form_Chart.Visible)
+            Finally
+                Variable.flag_Start = False
+            End Try
+            Forms.Form_Chart = Nothing
+        End Using
+    End Sub
+
+End Class
