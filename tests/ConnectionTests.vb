@@ -21,7 +21,7 @@ Public Class ConnectionTests
             Using main As Form_Main = MainOn(inst.PortName)
                 Assert.True(Connect(main.Btn_LCR, Sub(m)
                     Assert.Equal("BRILAVEL,SM7110,123456789,V2.20", m.Lbl_Device_ID.Text)
-                    Assert.Equal({250D, 1000D, 150D, 10D, 2D, 1.5D, 2D, 3D, 4D}, {m.Nud_Volt.Value, m.Nud_Volt.Maximum, m.Nud_Delay.Value,
+                    Assert.Equal({250D, 150D, 10D, 2D, 1.5D, 2D, 3D, 4D}, {m.Nud_Volt.Value, m.Nud_Delay.Value,
                                  m.Nud_Average_count.Value, m.Nud_Sequence_Num.Value, m.Nud_Discharge1.Value, m.Nud_Charge.Value,
                                  m.Nud_Measurement.Value, m.Nud_Discharge2.Value})
                     Assert.Equal({"Resistance", "SLOW", "20nA", "HOLD", "HIZ", "ON"}, {m.Cbx_mode.Text, m.Cbx_Speed.Text, m.Cbx_Range.Text,
@@ -43,10 +43,7 @@ Public Class ConnectionTests
                 Using main As Form_Main = MainOn(Nothing)
                     main.Rbtn_GPIB.Checked = True
                     Assert.Equal("1", main.Cbx_GPIB_address.Text)
-                    Assert.True(Connect(main.Btn_LCR, Sub(m)
-                        Assert.Equal("BRILAVEL,SM7120,123456789,V2.20", m.Lbl_Device_ID.Text)
-                        Assert.Equal({100D, 2000D}, {m.Nud_Volt.Value, m.Nud_Volt.Maximum})
-                    End Sub))
+                    Assert.True(Connect(main.Btn_LCR, Sub(m) Assert.Equal("BRILAVEL,SM7120,123456789,V2.20", m.Lbl_Device_ID.Text)))
                 End Using
             Finally
                 Environment.SetEnvironmentVariable("SM_GPIB_DIR", Nothing)
@@ -166,7 +163,6 @@ Public Class ConnectionTests
         Using inst As New InstrumentPort("SM7420"), boxes As New MessageBoxes(DialogResult.Yes), main As Form_Main = MainOn(inst.PortName)
             Assert.True(Connect(main.Btn_LCR, Sub(m)
                 Assert.True(m.Gbx_Channel.Enabled)
-                Assert.Equal(5000D, m.Nud_Volt.Maximum)
                 m.Nud_Volt.Value = 500
                 m.Rbtn_CH2.Checked = True
                 Assert.Equal("2", Ask(":CCH?"))

@@ -25,6 +25,14 @@ Public Class InstrumentPort
             If sw.ElapsedMilliseconds > 10000 Then Throw New TimeoutException("No pty at " & PortName)
             Threading.Thread.Sleep(50)
         Loop
+        ' Waits until the stand-in answers, so that on a loaded machine the program's first query
+        ' does not time out while mono is still starting it.
+        Using probe As New IO.Ports.SerialPort(PortName)
+            probe.ReadTimeout = 30000
+            probe.Open()
+            probe.Write("*OPC?" & vbCrLf)
+            probe.ReadLine()
+        End Using
     End Sub
 
     ''' <summary>
