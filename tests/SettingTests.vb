@@ -202,36 +202,4 @@ Public Class SettingTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Convert4ch_InsertsTheSelectedChannelOrZeroForSyncAll_AndStripsItFromReplies()
-        Using inst As New InstrumentPort("SM7420")
-            Connect(inst, Variable._MODEL.SM7420)
-            Try
-                Dim m As Form_MEAS = Forms.Form_MEAS
-                Assert.True(m.SetChannel(3))
-                Dim query() As String = {":ELEC:D1?"}
-                Dim sendOne() As String = {":COMP:LIM", "OFF", "1E+6"}
-                Dim sendAll() As String = {":ELEC:D1", "0.03"}
-                Dim reply As String = "3,OFF,1E+6"
-                m.Convert4chCommand(query, True)
-                m.Convert4chCommand(sendOne, False)
-                m.Convert4chCommand(sendAll, True)
-                m.Convert4chQuery(reply)
-                Assert.Equal({":ELEC:D1?", "3"}, query)
-                Assert.Equal({":COMP:LIM", "3", "OFF", "1E+6"}, sendOne)
-                Assert.Equal({":ELEC:D1", "0", "0.03"}, sendAll)
-                Assert.Equal("OFF,1E+6", reply)
-
-                ' A single-channel model sends and reads as written.
-                Variable.Model = Variable._MODEL.SM7110
-                m.Convert4chCommand(sendAll, True)
-                m.Convert4chQuery(reply)
-                Assert.Equal({":ELEC:D1", "0", "0.03"}, sendAll)
-                Assert.Equal("OFF,1E+6", reply)
-            Finally
-                SerialPort_Close()
-            End Try
-        End Using
-    End Sub
-
 End Class

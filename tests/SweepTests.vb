@@ -338,7 +338,7 @@ Public Class SweepTests
 
     ''' <summary>
     ''' Answers the file dialogs that open on the test's thread as a user does: the path is typed into
-    ''' the file name box, which has the focus, and the dialog's Save/Open button is pressed.
+    ''' the file name box (the dialog's only editable combo box) and its Save/Open button is pressed.
     ''' </summary>
     Private Class FileDialogs
         Implements IDisposable
@@ -354,12 +354,17 @@ Public Class SweepTests
 
         Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
             For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
-                If f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso m_Paths.Count > 0 Then
-                    f.ActiveControl.Text = m_Paths.Dequeue()
+                Dim name As ComboBox = Boxes(f).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                If f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso name IsNot Nothing AndAlso m_Paths.Count > 0 Then
+                    name.Text = m_Paths.Dequeue()
                     f.AcceptButton.PerformClick()
                 End If
             Next
         End Sub
+
+        Private Shared Function Boxes(ByVal c As Control) As IEnumerable(Of ComboBox)
+            Return c.Controls.OfType(Of ComboBox)().Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf Boxes))
+        End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
             m_Timer.Dispose()
