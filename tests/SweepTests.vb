@@ -354,8 +354,9 @@ Public Class SweepTests
 
         Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
             For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
+                If f.GetType().Name <> "DialogForm" OrElse Not f.Visible OrElse m_Paths.Count = 0 Then Continue For
                 Dim name As ComboBox = Boxes(f).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                If f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso name IsNot Nothing AndAlso m_Paths.Count > 0 Then
+                If name IsNot Nothing Then
                     name.Text = m_Paths.Dequeue()
                     f.AcceptButton.PerformClick()
                 End If
