@@ -609,9 +609,9 @@ Public Class Form_Chart
             stw.Restart()
 
             Chart1.Series.Clear()
-            ' The measurement mode is read only on the first sample, so mode_number and the Y-axis
-            ' title follow the mode in force when data starts.
-            If drawingPoint = 0 Then
+            ' The measurement mode is read once data exists, so mode_number and the Y-axis title
+            ' follow the mode of the run even when the first redraw comes after several samples.
+            If drawingPoint >= 0 Then
                 setingGraph()
             End If
 

@@ -117,6 +117,7 @@ Public Class ChartTests
             ' The run as StartMeasure and SaveData drive the chart.
             Variable.flag_Start = True
             Variable.Meas_Loop = True
+            Variable.Mode = "A"
             c.ChartDataClear()
             c.Drawing_Start()
             Try
@@ -124,6 +125,8 @@ Public Class ChartTests
                 c.ChartDataManager("2.0E+9", 1)
                 Pump(3000, Function() Rows().Count = 2)
                 Assert.Equal(2, Rows().Count)
+                ' Two readings before the first redraw: the Y axis still names the run's mode.
+                Assert.Equal(c.mode_name(1), c.Chart1.ChartAreas(0).AxisY.Title)
                 Assert.Equal(2.0, Rows()(1)(0))
                 Assert.Equal(2000000000.0, Rows()(1)(1))
 
