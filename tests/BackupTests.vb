@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-
 ''' <summary>
 ''' J19 and J20: Command > Backup (Form_Backup) and Command > Restore (Btn_file) with the instrument
 ''' stand-in.
@@ -12,43 +9,6 @@ Public Class BackupTests
     Public Sub New()
         Variable.defaultlang = "en-US"
     End Sub
-
-    ''' <summary>
-    ''' Answers a file dialog of the program as a user does who picks the given file: once the dialog
-    ''' is open, it closes it with that file and OK, as its Save/Open button does (Mono's button also
-    ''' records the file in ~/.recently-used, which parallel runs may leave unreadable; that is left
-    ''' out). Offered keeps the name the dialog offered.
-    ''' </summary>
-    Private NotInheritable Class FileDialogAnswer
-        Implements IDisposable
-
-        Public Offered As String
-        Private ReadOnly m_Dialog As FileDialog
-        Private ReadOnly m_Path As String
-        Private ReadOnly m_Timer As New Timer With {.Interval = 50}
-
-        Public Sub New(ByVal dialog As FileDialog, ByVal path As String)
-            m_Dialog = dialog
-            m_Path = path
-            AddHandler m_Timer.Tick, AddressOf Tick
-            m_Timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-            Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-            Dim form As Form = CType(GetType(CommonDialog).GetField("form", flags).GetValue(m_Dialog), Form)
-            If Not form.Visible Then Return
-            m_Timer.Stop()
-            Offered = m_Dialog.FileName
-            m_Dialog.FileName = m_Path
-            GetType(FileDialog).GetMethod("CleanupOnClose", flags).Invoke(m_Dialog, Nothing)
-            form.DialogResult = DialogResult.OK
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Timer.Dispose()
-        End Sub
-    End Class
 
     ' Connects over RS-232C and opens the measurement window, which reads the model and version.
     Private Shared Sub Connect(ByVal inst As InstrumentPort)
@@ -79,31 +39,10 @@ Public Class BackupTests
         Return reply
     End Function
 
-    ' Clicks a Command menu item of the measurement window and runs act once its dialog is shown
-    ' (the dialog is shown again later, so not from Shown, which comes only the first time).
-    Private Shared Sub WithDialog(ByVal f As Form, ByVal item As ToolStripMenuItem, ByVal act As Action)
-        Dim failure As ExceptionDispatchInfo = Nothing
-        Using shown As New Timer With {.Interval = 50}
-            AddHandler shown.Tick, Sub()
-                                       If Not f.Visible Then Return
-                                       shown.Stop()
-                                       Try
-                                           act()
-                                       Catch ex As Exception
-                                           failure = ExceptionDispatchInfo.Capture(ex)
-                                       End Try
-                                       f.Close()
-                                   End Sub
-            shown.Start()
-            item.PerformClick()
-        End Using
-        If failure IsNot Nothing Then failure.Throw()
-    End Sub
-
     ' Command > Backup with the groups as the dialog offers them; gives the file name offered.
     Private Shared Function Backup(ByVal file As String) As String
-        Using answer As New FileDialogAnswer(Forms.Form_Backup.SaveFileDialog, file)
-            WithDialog(Forms.Form_Backup, Forms.Form_MEAS.BackupToolStripMenuItem, Sub() Forms.Form_Backup.Btn_backup.PerformClick())
+        Using answer As New Dialogs(file)
+            Dialogs.WhileShown(Forms.Form_Backup, AddressOf Forms.Form_MEAS.BackupToolStripMenuItem.PerformClick, Sub() Forms.Form_Backup.Btn_backup.PerformClick())
             Return answer.Offered
         End Using
     End Function
@@ -111,8 +50,8 @@ Public Class BackupTests
     ' Command > Restore: selects the file, lets choose change the groups, and restores.
     Private Shared Sub Restore(ByVal file As String, Optional ByVal choose As Action(Of Btn_file) = Nothing)
         Dim f As Btn_file = Forms.Btn_file
-        Using New FileDialogAnswer(f.OpenFileDialog, file)
-            WithDialog(f, Forms.Form_MEAS.RestoreToolStripMenuItem,
+        Using New Dialogs(file)
+            Dialogs.WhileShown(f, AddressOf Forms.Form_MEAS.RestoreToolStripMenuItem.PerformClick,
                        Sub()
                            f.Button1.PerformClick()
                            If choose IsNot Nothing Then choose(f)

@@ -1,6 +1,5 @@
 Imports System.Data
 Imports System.Drawing
-Imports System.Runtime.ExceptionServices
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports Res = SMSampleApplication.My.Resources.Resources
 
@@ -25,65 +24,12 @@ Public Class ChartTests
         Variable.flag_Start = False
     End Sub
 
-    ''' <summary>
-    ''' Answers the colour and file dialogs that open on the test's thread: the file dialog gets
-    ''' FileName and the file type at TypeIndex, then each is closed with OK or Save.
-    ''' </summary>
-    Private Class CommonDialogs
-        Implements IDisposable
-
-        Public FileName As String = ""
-        Public TypeIndex As Integer = 0
-        Private ReadOnly m_Timer As New Timer With {.Interval = 50}
-
-        Public Sub New()
-            AddHandler m_Timer.Tick, AddressOf Tick
-            m_Timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-            For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
-                If f.GetType().Name <> "DialogForm" OrElse f.IsDisposed OrElse Not f.Visible Then Continue For
-                Dim combos = f.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).ToList()
-                If combos.Count = 2 Then
-                    combos.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = TypeIndex
-                    combos.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-                End If
-                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK" OrElse b.Text = "Save").PerformClick()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Timer.Dispose()
-        End Sub
-    End Class
-
     Private Shared Sub Pump(ByVal ms As Integer, Optional ByVal until As Func(Of Boolean) = Nothing)
         Dim sw As Stopwatch = Stopwatch.StartNew()
         Do While sw.ElapsedMilliseconds < ms AndAlso (until Is Nothing OrElse Not until())
             System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
-    End Sub
-
-    ''' <summary>
-    ''' Does what the user does in the modal window once it is shown (open shows it), then
-    ''' closes it if it is still open; a failure inside is thrown after the window is gone.
-    ''' </summary>
-    Private Shared Sub WhileShown(ByVal dialog As Form, ByVal open As Action, ByVal actions As Action)
-        Dim failure As Exception = Nothing
-        Dim handler As EventHandler = Sub()
-                                          Try
-                                              actions()
-                                          Catch ex As Exception
-                                              failure = ex
-                                          End Try
-                                          If dialog.Visible Then dialog.Close()
-                                      End Sub
-        AddHandler dialog.Shown, handler
-        open()
-        RemoveHandler dialog.Shown, handler
-        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
     Private Shared Function Rows() As DataRowCollection
@@ -110,7 +56,7 @@ Public Class ChartTests
     <Fact>
     Public Sub J21_TimerRunDrawsLive_StopFreezes_StartResumes_AutoScale_SaveImage()
         Dim image As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".png")
-        Using boxes As New MessageBoxes(), dialogs As New CommonDialogs With {.FileName = image, .TypeIndex = 3}
+        Using boxes As New MessageBoxes(), dialogs As New Dialogs(image) With {.FilterIndex = 4}
             Start(Variable._MODEL.SM7110)
             Dim c As Form_Chart = Forms.Form_Chart
             c.Show()
@@ -170,7 +116,7 @@ Public Class ChartTests
 
     <Fact>
     Public Sub J22_GraphSetOkRedrawsScaleRangeColourLineTypeAndVisibility_AndTheyStayAfterARestart()
-        Using boxes As New MessageBoxes(), dialogs As New CommonDialogs()
+        Using boxes As New MessageBoxes(), dialogs As New Dialogs()
             Start(Variable._MODEL.SM7420)
             Forms.Form_Chart.Show()
             For i As Integer = 0 To 19
@@ -189,7 +135,7 @@ Public Class ChartTests
                                       Assert.Equal({True, True, False, True}, _
                                                    {1, 2, 3, 4}.Select(Function(k) chart.Series("Measured Value(CH" & k & ")").Enabled).ToArray())
                                   End Sub
-            WhileShown(s, AddressOf Forms.Form_Chart.GraphSetToolStripMenuItem.PerformClick,
+            Dialogs.WhileShown(s, AddressOf Forms.Form_Chart.GraphSetToolStripMenuItem.PerformClick,
                        Sub()
                            s.Cbx_Y_scale.SelectedIndex = 1
                            s.Cbx_X_MAXMIN.SelectedIndex = 1
@@ -229,7 +175,7 @@ Public Class ChartTests
             Forms.Form_Chart.ChartDataManager("1E+9", 0)
             Dim s As Form_ChartSet = Forms.Form_ChartSet
             Dim openAfter As New List(Of Boolean)
-            WhileShown(s, AddressOf Forms.Form_Chart.GraphSetToolStripMenuItem.PerformClick,
+            Dialogs.WhileShown(s, AddressOf Forms.Form_Chart.GraphSetToolStripMenuItem.PerformClick,
                        Sub()
                            s.Cbx_X_MAXMIN.SelectedIndex = 1
                            s.Text_X_MIN.Text = "5"
@@ -268,7 +214,7 @@ Public Class ChartTests
             Dim previewRows As Integer = -1
             Dim shown As String() = {}
             Forms.Form_Main.Show()
-            WhileShown(Forms.Form_MEAS, AddressOf Forms.Form_Main.Btn_Skip.PerformClick,
+            Dialogs.WhileShown(Forms.Form_MEAS, AddressOf Forms.Form_Main.Btn_Skip.PerformClick,
                        Sub()
                            Forms.Form_MEAS.GraphToolStripMenuItem.PerformClick()
                            previewRows = Rows().Count
@@ -296,7 +242,7 @@ Public Class ChartTests
 
     <Fact>
     Public Sub WhileMeasuring_SaveWithDrawingOnAndClosingTheChartAreRefused()
-        Using boxes As New MessageBoxes(), dialogs As New CommonDialogs With {.FileName = Path.GetTempFileName()}
+        Using boxes As New MessageBoxes(), dialogs As New Dialogs(Path.GetTempFileName())
             Start(Variable._MODEL.SM7110)
             Forms.Form_Chart.Show()
             Variable.flag_Start = True

@@ -152,7 +152,7 @@ Public Class MeasurementTests
     Private Sub Measure(ByVal model As String, ByVal body As Action(Of Form_MEAS, MessageBoxes, String))
         Using inst As New InstrumentPort(model, "1E+9"), boxes As New MessageBoxes(DialogResult.OK)
             Dim csv As String = Path.Combine(inst.Folder, "run.csv")
-            Using New SaveAs(csv)
+            Using New Dialogs(csv)
                 Forms.Form_Main.Rbtn_RS.Checked = True
                 Variable.flag_Connection = True
                 Assert.True(SerialPor_Open(inst.PortName, 9600))
@@ -195,33 +195,5 @@ Public Class MeasurementTests
         Loop
         Return lines
     End Function
-
-    ''' <summary>
-    ''' Answers the program's save dialog as a user does: a timer on the test's thread types the
-    ''' file name into the file name box of Mono's open file dialog and presses its Save button.
-    ''' </summary>
-    Private Class SaveAs
-        Implements IDisposable
-
-        Private ReadOnly m_Timer As New Timer With {.Interval = 50}
-
-        Public Sub New(ByVal file As String)
-            AddHandler m_Timer.Tick, Sub()
-                                         For Each d As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible).ToList()
-                                             Controls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                                             d.AcceptButton.PerformClick()
-                                         Next
-                                     End Sub
-            m_Timer.Start()
-        End Sub
-
-        Private Shared Function Controls(ByVal c As Control) As IEnumerable(Of Control)
-            Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Timer.Dispose()
-        End Sub
-    End Class
 
 End Class

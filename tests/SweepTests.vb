@@ -98,7 +98,7 @@ Public Class SweepTests
                 f.Btn_List.PerformClick()
                 Forms.Form_ChartList.Btn_AutoSet.PerformClick()
                 Forms.Form_ChartList.Btn_OK.PerformClick()
-                Using dialogs As New FileDialogs(csv)
+                Using dialogs As New Dialogs(csv)
                     f.Btn_Start.PerformClick()
                 End Using
                 Assert.Single(Column(csv, 2, 1))
@@ -232,7 +232,7 @@ Public Class SweepTests
             l.Btn_AutoSet.PerformClick()
             l.DataGridViewPlus1.Rows(1).Cells(1).Value = "125"
             Dim list As String = Path.Combine(m_Dir, "list.txt")
-            Using dialogs As New FileDialogs(list, list), boxes As New MessageBoxes()
+            Using dialogs As New Dialogs(list, list), boxes As New MessageBoxes()
                 l.Btn_Save.PerformClick()
                 l.Btn_Clear.PerformClick()
                 l.Btn_Load.PerformClick()
@@ -298,7 +298,7 @@ Public Class SweepTests
         If edit IsNot Nothing Then edit(l)
         l.Btn_OK.PerformClick()
         Dim csv As String = Path.Combine(m_Dir, Path.GetRandomFileName() & ".csv")
-        Using dialogs As New FileDialogs(csv)
+        Using dialogs As New Dialogs(csv)
             f.Btn_Start.PerformClick()
         End Using
         Return csv
@@ -335,41 +335,5 @@ Public Class SweepTests
         l.DataGridViewPlus1.CurrentCell = l.DataGridViewPlus1.Rows(row).Cells(col)
         l.DataGridViewPlus1.Rows(row).Cells(col).Selected = True
     End Sub
-
-    ''' <summary>
-    ''' Answers the file dialogs that open on the test's thread as a user does: the path is typed into
-    ''' the file name box (the dialog's only editable combo box) and its Save/Open button is pressed.
-    ''' </summary>
-    Private Class FileDialogs
-        Implements IDisposable
-
-        Private ReadOnly m_Paths As Queue(Of String)
-        Private ReadOnly m_Timer As New Timer With {.Interval = 50}
-
-        Public Sub New(ByVal ParamArray paths() As String)
-            m_Paths = New Queue(Of String)(paths)
-            AddHandler m_Timer.Tick, AddressOf Tick
-            m_Timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-            For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToList()
-                If f.GetType().Name <> "DialogForm" OrElse Not f.Visible OrElse m_Paths.Count = 0 Then Continue For
-                Dim name As ComboBox = Boxes(f).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                If name IsNot Nothing Then
-                    name.Text = m_Paths.Dequeue()
-                    f.AcceptButton.PerformClick()
-                End If
-            Next
-        End Sub
-
-        Private Shared Function Boxes(ByVal c As Control) As IEnumerable(Of ComboBox)
-            Return c.Controls.OfType(Of ComboBox)().Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf Boxes))
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Timer.Dispose()
-        End Sub
-    End Class
 
 End Class
