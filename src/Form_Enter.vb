@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Shown while a run is triggered by the Enter key: each press of Enter, or of the button, takes
-''' one reading. Closing it by hand during the run stops the run as the Stop button does.
+''' one reading.
 ''' </summary>
 Public Class Form_Enter
 
@@ -10,12 +10,6 @@ Public Class Form_Enter
 
     Private Sub Btn_Enter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Enter.Click
         Form_MEAS.Sampling()
-    End Sub
-
-    Private Sub Form_Enter_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        If Variable.Meas_Loop Then
-            Form_MEAS.Btn_Stop.PerformClick()
-        End If
     End Sub
 
 End Class

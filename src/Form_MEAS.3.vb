@@ -229,9 +229,8 @@ Partial Public Class Form_MEAS
 
     Private Sub Btn_Stop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Stop.Click
         ' The button is disabled while StopMeasure shows its modal messages, so a second click
-        ' cannot start another stop. A run stopped by hand ends with the abort message.
+        ' cannot start another stop.
         Me.Btn_Stop.Enabled = False
-        Me.flag_meascheck = False
         StopMeasure()
         Me.Btn_Stop.Enabled = True
     End Sub

@@ -699,6 +699,8 @@ Partial Public Class Form_MEAS
                 If Not Meas_Loop Then Exit Sub
                 Application.DoEvents()
             End While
+            ' A Stop handled during the wait has ended the run: no reading after it.
+            If Not Meas_Loop Then Exit Sub
             Timer_Loop.Reset()
             Timer_Loop.Start()
             Sampling()

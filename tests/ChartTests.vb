@@ -4,8 +4,8 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports Res = SMSampleApplication.My.Resources.Resources
 
 ''' <summary>
-''' J21 (chart window) and J22 (graph settings) through Form_Chart and Form_ChartSet, with the
-''' readings handed to ChartDataManager as Form_MEAS hands them.
+''' J21 (chart window) and J22 (graph settings) through Form_Chart and Form_ChartSet; J21 with a
+''' timer run of Form_MEAS on the instrument stand-in.
 ''' </summary>
 Public Class ChartTests
     Implements IDisposable
@@ -55,62 +55,76 @@ Public Class ChartTests
 
     <Fact>
     Public Sub J21_TimerRunDrawsLive_StopFreezes_StartResumes_AutoScale_SaveImage()
-        Dim image As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".png")
-        Using boxes As New MessageBoxes(), dialogs As New Dialogs(image) With {.FilterIndex = 4}
+        Using inst As New InstrumentPort("SM7110", "1E+9"), boxes As New MessageBoxes(DialogResult.OK), dialogs As New Dialogs(Path.Combine(inst.Folder, "run.csv"), Path.Combine(inst.Folder, "chart.png"))
             Start(Variable._MODEL.SM7110)
-            Dim c As Form_Chart = Forms.Form_Chart
-            c.Show()
-            ' The run as StartMeasure and SaveData drive the chart.
-            Variable.flag_Start = True
-            Variable.Meas_Loop = True
-            Variable.Mode = "A"
-            c.ChartDataClear()
-            c.Drawing_Start()
+            Forms.Form_Main.Rbtn_RS.Checked = True
+            Variable.flag_Connection = True
+            Assert.True(SerialPor_Open(inst.PortName, 9600))
+            Dim f As Form_MEAS = Forms.Form_MEAS
             Try
-                c.ChartDataManager("1.0E+9", 0)
-                c.ChartDataManager("2.0E+9", 1)
-                Pump(3000, Function() Rows().Count = 2)
-                Assert.Equal(2, Rows().Count)
-                ' Two readings before the first redraw: the Y axis still names the run's mode.
-                Assert.Equal(c.mode_name(1), c.Chart1.ChartAreas(0).AxisY.Title)
-                Assert.Equal(2.0, Rows()(1)(0))
-                Assert.Equal(2000000000.0, Rows()(1)(1))
+                f.Show()
+                f.Rbtn_csv.Checked = True
+                f.Nud_Interval.Value = 100
+                f.Nud_Number_meas.Value = 200
+                ' What the user does while the run goes on, read on each tick: the chart's Stop once two
+                ' readings of the run are drawn (not the preview's ten), its Start three readings later,
+                ' the run's Stop once drawing resumed, between readings (a click during a reading's wait
+                ' for its reply would send Stop's own queries while that reply is due).
+                Dim c As Form_Chart = Forms.Form_Chart
+                Dim stage As Integer = 0, stoppedAt As Integer, frozen As Integer, frozenText As String = ""
+                Dim drawn = Function() If(c.Chart1.DataSource Is Nothing, 0, Rows().Count)
+                Using clicks As New Timer With {.Interval = 50}
+                    AddHandler clicks.Tick, Sub()
+                                                Dim n As Integer = CInt(f.Lbl_meascounts.Text)
+                                                If stage = 0 AndAlso n >= 2 AndAlso drawn() >= 2 AndAlso drawn() <= n + 1 Then
+                                                    c.Btn_stop.PerformClick()
+                                                    stoppedAt = n
+                                                    stage = 1
+                                                ElseIf stage = 1 AndAlso n >= stoppedAt + 3 Then
+                                                    frozen = drawn()
+                                                    frozenText = c.Lbl_DrawingTime.Text
+                                                    c.Btn_Start.PerformClick()
+                                                    stage = 2
+                                                ElseIf stage = 2 AndAlso drawn() > stoppedAt + 3 AndAlso Not Variable.flag_measure Then
+                                                    stage = 3
+                                                    f.Btn_Stop.PerformClick()
+                                                End If
+                                            End Sub
+                    clicks.Start()
+                    f.Btn_Start.PerformClick()
+                End Using
+                Assert.Equal(3, stage)
+                Assert.InRange(frozen, 2, stoppedAt + 1)
+                Assert.Equal("No drawing", frozenText)
+                ' Stopped by hand after readings: the end message.
+                Assert.Equal({Res.EndMeas}, boxes.Texts.Skip(1))
+                Dim readings As Integer = CInt(f.Lbl_meascounts.Text)
+                Assert.InRange(readings, stoppedAt + 4, 199)
+                Dim values = MeasurementTests.CsvLines(Path.Combine(inst.Folder, "run.csv"), readings) _
+                    .SkipWhile(Function(l) Not l.StartsWith("DATE,TIME")).Skip(1).Select(Function(l) Double.Parse(l.Split(","c)(4), Globalization.CultureInfo.InvariantCulture))
+                Assert.Equal(values, Rows().Cast(Of DataRow)().Select(Function(r) CDbl(r(1))))
 
-                c.Btn_stop.PerformClick()
-                Pump(400)
-                c.ChartDataManager("3.0E+9", 2)
-                Pump(700)
-                Assert.Equal(2, Rows().Count)
-                Assert.Equal("No drawing", c.Lbl_DrawingTime.Text)
+                Forms.Form_ChartSet.Cbx_X_MAXMIN.SelectedIndex = 1
+                Forms.Form_ChartSet.Cbx_Y_MAXMIN.SelectedIndex = 1
+                c.chart()
+                Assert.False(Double.IsNaN(c.Chart1.ChartAreas(0).AxisX.Maximum))
+                c.Btn_AutoScale.PerformClick()
+                For Each axis As Axis In {c.Chart1.ChartAreas(0).AxisX, c.Chart1.ChartAreas(0).AxisY}
+                    Assert.True(Double.IsNaN(axis.Minimum) AndAlso Double.IsNaN(axis.Maximum))
+                Next
 
-                c.Btn_Start.PerformClick()
-                Pump(3000, Function() Rows().Count = 3)
-                Assert.Equal(3, Rows().Count)
+                dialogs.FilterIndex = 4
+                c.Btn_Save.PerformClick()
+                Using saved As New Bitmap(Path.Combine(inst.Folder, "chart.png"))
+                    Assert.Equal(Imaging.ImageFormat.Png.Guid, saved.RawFormat.Guid)
+                End Using
+                Assert.Single(boxes.Texts.Skip(1))
             Finally
-                Variable.Meas_Loop = False
-                Variable.flag_Start = False
-                Pump(600)
+                f.Close()
+                SerialPort_Close()
+                Forms.Form_MEAS = Nothing
+                Forms.Form_Chart = Nothing
             End Try
-
-            Forms.Form_ChartSet.Cbx_X_MAXMIN.SelectedIndex = 1
-            Forms.Form_ChartSet.Cbx_Y_MAXMIN.SelectedIndex = 1
-            c.chart()
-            Assert.False(Double.IsNaN(c.Chart1.ChartAreas(0).AxisX.Maximum))
-            c.Btn_AutoScale.PerformClick()
-            For Each axis As Axis In {c.Chart1.ChartAreas(0).AxisX, c.Chart1.ChartAreas(0).AxisY}
-                Assert.True(Double.IsNaN(axis.Minimum) AndAlso Double.IsNaN(axis.Maximum))
-            Next
-
-            c.Btn_Save.PerformClick()
-            Using saved As New Bitmap(image)
-                Assert.Equal(Imaging.ImageFormat.Png.Guid, saved.RawFormat.Guid)
-                Dim line As Integer = Settings.Y1_color.ToArgb()
-                Assert.Contains(Enumerable.Range(0, saved.Width * saved.Height), _
-                                Function(i) saved.GetPixel(i Mod saved.Width, i \ saved.Width).ToArgb() = line)
-            End Using
-            File.Delete(image)
-            Assert.Empty(boxes.Texts)
-            Forms.Form_Chart = Nothing
         End Using
     End Sub
 

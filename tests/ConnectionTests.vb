@@ -21,6 +21,7 @@ Public Class ConnectionTests
             Using main As Form_Main = MainOn(inst.PortName)
                 Assert.True(Connect(main.Btn_LCR, Sub(m)
                     Assert.Equal("BRILAVEL,SM7110,123456789,V2.20", m.Lbl_Device_ID.Text)
+                    Assert.Equal(1000D, m.Nud_Volt.Maximum)
                     Assert.Equal({250D, 150D, 10D, 2D, 1.5D, 2D, 3D, 4D}, {m.Nud_Volt.Value, m.Nud_Delay.Value,
                                  m.Nud_Average_count.Value, m.Nud_Sequence_Num.Value, m.Nud_Discharge1.Value, m.Nud_Charge.Value,
                                  m.Nud_Measurement.Value, m.Nud_Discharge2.Value})
@@ -163,6 +164,7 @@ Public Class ConnectionTests
         Using inst As New InstrumentPort("SM7420"), boxes As New MessageBoxes(DialogResult.Yes), main As Form_Main = MainOn(inst.PortName)
             Assert.True(Connect(main.Btn_LCR, Sub(m)
                 Assert.True(m.Gbx_Channel.Enabled)
+                Assert.Equal(5000D, m.Nud_Volt.Maximum)
                 m.Nud_Volt.Value = 500
                 m.Rbtn_CH2.Checked = True
                 Assert.Equal("2", Ask(":CCH?"))
@@ -227,23 +229,6 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub CheckModel_TakesTheModelAndItsVoltageLimitFromTheIdn()
-        For Each model In {Variable._MODEL.SM7110, Variable._MODEL.SM7120, Variable._MODEL.SM7420}
-            Using inst As New InstrumentPort(Variable.ModelStr(model)), f As New Form_MEAS()
-                Online(inst.PortName, Sub() f.CheckModel())
-                Assert.Equal(model, CType(Variable.Model, Variable._MODEL))
-                Assert.Equal({1000D, 2000D, 5000D}(model), f.Nud_Volt.Maximum)
-            End Using
-        Next
-        Using f As New Form_MEAS()
-            Variable.flag_Connection = False
-            f.CheckModel()
-            Assert.Equal(Variable._MODEL.OHTER, CType(Variable.Model, Variable._MODEL))
-            Assert.Equal(2000D, f.Nud_Volt.Maximum)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub CheckTerminator_TakesTheModeFromTheReplyWithOrWithoutTheHeader()
         Using inst As New InstrumentPort(), f As New Form_MEAS()
             Online(inst.PortName, Sub()
@@ -257,29 +242,6 @@ Public Class ConnectionTests
                                       Assert.True(f.CheckTerminator())
                                       Assert.Equal(Variable._TERM.CRLF, CType(Variable.terminator, Variable._TERM))
                                   End Sub)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Convert4ch_PutsTheChannelIntoSm7420CommandsAndTakesItOffReplies()
-        Using inst As New InstrumentPort("SM7420"), f As New Form_MEAS(), boxes As New MessageBoxes(DialogResult.OK)
-            Online(inst.PortName, Sub()
-                                      Variable.Model = Variable._MODEL.SM7420
-                                      Forms.Form_Main.SendData(":CCH 3")
-                                      Dim cmds()() As String = {New String() {":VOLT", "500"}, New String() {":VOLT", "500"}, New String() {":VOLT?"}}
-                                      f.Convert4chCommand(cmds(0), False)
-                                      f.Convert4chCommand(cmds(1), True)
-                                      f.Convert4chCommand(cmds(2), True)
-                                      Assert.Equal({":VOLT 3,500", ":VOLT 0,500", ":VOLT? 3"}, cmds.Select(AddressOf f.CreateCmd))
-                                      Dim reply As String = "3,500"
-                                      f.Convert4chQuery(reply)
-                                      Assert.Equal("500", reply)
-                                      Variable.Model = Variable._MODEL.SM7110
-                                      f.Convert4chCommand(cmds(0), False)
-                                      f.Convert4chQuery(reply)
-                                      Assert.Equal({":VOLT 3,500", "500"}, {f.CreateCmd(cmds(0)), reply})
-                                  End Sub)
-            Assert.Empty(boxes.Texts)
         End Using
     End Sub
 

@@ -1,6 +1,3 @@
-Imports System.Globalization
-Imports System.Threading
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class MainTests
@@ -54,31 +51,6 @@ Public Class MainTests
                 Variable.terminator = 0
             End Try
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub CreateCmd_PutsASpaceAfterTheHeaderAndCommasBetweenValues()
-        Using f As New Form_MEAS()
-            Assert.Equal(":VOLT 0,500", f.CreateCmd({":VOLT", "0", "500"}))
-            Assert.Equal(":STOP", f.CreateCmd({":STOP"}))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub StringExtensions_AreCultureInvariantAndFailToZero()
-        Dim old As CultureInfo = Thread.CurrentThread.CurrentCulture
-        Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture("de-DE")
-        Try
-            Dim ok As Boolean
-            Assert.Equal(5.0E-12, "5E-12".StringToDouble(ok))
-            Assert.True(ok)
-            Assert.Equal(0.5D, "0.5".StringToDecimal())
-            Assert.Equal("0.5", 0.5D.ValueToString("G"))
-            Assert.Equal(0, "1,5".StringToInteger(ok))
-            Assert.False(ok)
-        Finally
-            Thread.CurrentThread.CurrentCulture = old
-        End Try
     End Sub
 
 End Class

@@ -84,22 +84,6 @@ Public Class MeasurementTests
     End Sub
 
     <Fact>
-    Public Sub ClosingTheEnterWindowStopsTheRunWithTheAbortMessage()
-        Measure("SM7110", Sub(f, boxes, csv)
-                              f.Rbtn_Enter_key.Checked = True
-                              f.Nud_Number_meas.Value = 3
-                              f.Btn_Start.PerformClick()
-                              Forms.Form_Enter.Btn_Enter.PerformClick()
-                              Forms.Form_Enter.Close()
-
-                              Assert.False(Variable.Meas_Loop)
-                              Assert.Equal({Res.AbortMeas}, boxes.Texts.Skip(1))
-                              Assert.True(f.Btn_Start.Enabled)
-                              Assert.Single(CsvLines(csv, 1).SkipWhile(Function(l) Not l.StartsWith("DATE,TIME")).Skip(1))
-                          End Sub)
-    End Sub
-
-    <Fact>
     Public Sub J14_ExcelOutputFailsWithErrExcelThenAbortMeas()
         Measure("SM7110", Sub(f, boxes, csv)
                               f.Rbtn_excelnew.Checked = True
@@ -178,7 +162,7 @@ Public Class MeasurementTests
     ''' The lines of the CSV file once Output_thread has closed it with the given number of rows
     ''' after the header.
     ''' </summary>
-    Private Shared Function CsvLines(ByVal csv As String, ByVal rows As Integer) As String()
+    Friend Shared Function CsvLines(ByVal csv As String, ByVal rows As Integer) As String()
         Dim sw As Stopwatch = Stopwatch.StartNew()
         Dim lines() As String = {}
         Do While sw.ElapsedMilliseconds < 5000

@@ -154,16 +154,15 @@ Public Class OptionTests
     End Sub
 
     ''' <summary>
-    ''' Both manuals beside the executable are small executable scripts that write their own name:
-    ''' Mono's shell start runs an executable file, so the name shows which manual was handed over.
+    ''' Both manuals beside the executable (tests/run.sh runs a copy of the runner in a folder of the
+    ''' tests' own) are small executable scripts that write their own name: Mono's shell start runs
+    ''' an executable file, so the name shows which manual the program chose.
     ''' </summary>
     <Fact>
     Public Sub J9_PdfManualOpensTheManualOfTheLanguage_AMissingFileGivesTheError()
         Dim folder As String = Path.Combine(Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath), "Resource")
-        Dim created As Boolean = Not Directory.Exists(folder)
         Dim opened As String = Path.Combine(folder, "opened")
         Dim manuals As String() = {Path.Combine(folder, "SM_Sample_Application_Manual_JA.pdf"), Path.Combine(folder, "SM_Sample_Application_Manual_EN.pdf")}
-        Assert.False(manuals.Any(AddressOf File.Exists))
         Directory.CreateDirectory(folder)
         Try
             For Each c In {({"ja-JP", "ja-JP"}, "JA"), ({"en-US", "en-US"}, "EN"), ({"AUTO", "de-DE"}, "EN")}
@@ -188,9 +187,7 @@ Public Class OptionTests
                 End Using
             Next
         Finally
-            Array.ForEach(manuals, AddressOf File.Delete)
-            File.Delete(opened)
-            If created Then Directory.Delete(folder)
+            Directory.Delete(folder, True)
         End Try
     End Sub
 

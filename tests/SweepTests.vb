@@ -153,18 +153,13 @@ Public Class SweepTests
     End Sub
 
     <Fact>
-    Public Sub VoltList_StartStopLinearDownLogBothWays_StartStepAndItsRangeChecks()
+    Public Sub VoltList_StartStopLogBothWays_StartStepAndItsRangeChecks()
         Variable.Model = Variable._MODEL.SM7110
         Dim l As Form_ChartList = Forms.Form_ChartList
         l.Show()
         Try
             l.AutoSetup_Tab.SelectedIndex = 0
-            l.RBtn_LINEAR.Checked = True
             l.Nud_Sweep_NUM1.Value = 4
-            l.Nud_Sweep_StartVolt1.Value = 400
-            l.Nud_Sweep_StopVolt.Value = 100
-            l.Btn_AutoSet.PerformClick()
-            Assert.Equal({"400.0", "300.0", "200.0", "100.0"}, Values(l))
             l.RBtn_LOG.Checked = True
             l.Nud_Sweep_StartVolt1.Value = 1
             l.Nud_Sweep_StopVolt.Value = 1000

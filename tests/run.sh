@@ -5,7 +5,12 @@ set -eu
 cd "$(dirname "$0")/.."
 dotnet build tests/SMSampleApplication.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 out=tests/bin/Debug/net48
-runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -name xunit.console.exe -path '*net48*' | head -1)
+# A copy of the runner in a folder of the tests' own: the program's files beside its executable
+# (Application.ExecutablePath) are then the tests' to write, not the NuGet cache's.
+tools=$(dirname "$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -name xunit.console.exe -path '*net48/*' | head -1)")
+rm -rf "$out/runner"
+cp -r "$tools" "$out/runner"
+runner=$out/runner/xunit.console.exe
 export MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/Debug/net48/ptyhelper.so"
 # A home of their own keeps the tests' settings and Mono's dialog files apart from the user's.
 home=$(mktemp -d)

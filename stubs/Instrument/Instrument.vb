@@ -20,8 +20,8 @@ Module Instrument
     Dim Serial As String = "123456789"
     Dim Version As String = "V2.20"
 
-    Const Commands As String = "*IDN? *ESR? *OPC? *TRG STATus? STARt STOP MEASure? MEASure:RESult? SEQuence:MEASure? " &
-        "MEASure:MONItor? IO:OUTPut? OPEN? OPEN:VALue? CONTact? CONTact:VALue? CONTact:CABLe:AUTO? PANel:SAVE PANel:SAVE? PANel:LOAD RESet"
+    Const Commands As String = "*IDN? *ESR? *OPC? *TRG STATus? STARt STOP MEASure:RESult? SEQuence:MEASure? " &
+        "IO:OUTPut? OPEN? OPEN:VALue? CONTact? CONTact:VALue? CONTact:CABLe:AUTO? PANel:SAVE PANel:SAVE? PANel:LOAD RESet"
     Const CME As Integer = &H20
     Const EXE As Integer = &H10
 
@@ -121,17 +121,10 @@ Module Instrument
                 If cmd = "SEQuence:MEASure?" Then Trigger()
                 WaitReading()
                 Return String.Join(",", chs.Select(Function(c) Fields(c, mask)))
-            Case "MEASure?", "MEASure:MONItor?"
-                WaitReading()
-                Return Fields(Chan(args), If(cmd = "MEASure?", 2, 8))
             Case "IO:OUTPut?"
-                Dim pin As String = Canon("ERR|CCH|OPEN|IN|PASS|EOM|INDE|VCH|VON|HI|LO|FAIL", args(0))
-                Dim f() As String = Fields(Chan({}), 196).Split(","c)
-                Dim judge As String = f(0)
-                Dim lit As Boolean = If(pin = "EOM" Or pin = "INDE", Date.Now >= ReadyAt, If(pin = "VON", Running,
-                    If(pin = "CCH", f(1) = "1", If(pin = "VCH", f(2) = "1", If(pin = "PASS", judge = "IN",
-                    If(pin = "FAIL", judge = "HI" Or judge = "LO", judge = pin))))))
-                Return If(lit, "1", "0")
+                ' The program reads only the EOM pin: lit once the reading is ready.
+                Canon("EOM", args(0))
+                Return If(Date.Now >= ReadyAt, "1", "0")
             Case "OPEN?"
                 For Each c As Integer In Channels(0)
                     OpenC(c) = Stray(c)
