@@ -55,77 +55,66 @@ Public Class ChartTests
 
     <Fact>
     Public Sub J21_TimerRunDrawsLive_StopFreezes_StartResumes_AutoScale_SaveImage()
-        Using inst As New InstrumentPort("SM7110", "1E+9"), boxes As New MessageBoxes(DialogResult.OK), dialogs As New Dialogs(Path.Combine(inst.Folder, "run.csv"), Path.Combine(inst.Folder, "chart.png"))
-            Start(Variable._MODEL.SM7110)
-            Forms.Form_Main.Rbtn_RS.Checked = True
-            Variable.flag_Connection = True
-            Assert.True(SerialPor_Open(inst.PortName, 9600))
-            Dim f As Form_MEAS = Forms.Form_MEAS
-            Try
-                f.Show()
-                f.Rbtn_csv.Checked = True
-                f.Nud_Interval.Value = 100
-                f.Nud_Number_meas.Value = 200
-                ' What the user does while the run goes on, read on each tick: the chart's Stop once two
-                ' readings of the run are drawn (not the preview's ten), its Start three readings later,
-                ' the run's Stop once drawing resumed, between readings (a click during a reading's wait
-                ' for its reply would send Stop's own queries while that reply is due).
-                Dim c As Form_Chart = Forms.Form_Chart
-                Dim stage As Integer = 0, stoppedAt As Integer, frozen As Integer, frozenText As String = ""
-                Dim drawn = Function() If(c.Chart1.DataSource Is Nothing, 0, Rows().Count)
-                Using clicks As New Timer With {.Interval = 50}
-                    AddHandler clicks.Tick, Sub()
-                                                Dim n As Integer = CInt(f.Lbl_meascounts.Text)
-                                                If stage = 0 AndAlso n >= 2 AndAlso drawn() >= 2 AndAlso drawn() <= n + 1 Then
-                                                    c.Btn_stop.PerformClick()
-                                                    stoppedAt = n
-                                                    stage = 1
-                                                ElseIf stage = 1 AndAlso n >= stoppedAt + 3 Then
-                                                    frozen = drawn()
-                                                    frozenText = c.Lbl_DrawingTime.Text
-                                                    c.Btn_Start.PerformClick()
-                                                    stage = 2
-                                                ElseIf stage = 2 AndAlso drawn() > stoppedAt + 3 AndAlso Not Variable.flag_measure Then
-                                                    stage = 3
-                                                    f.Btn_Stop.PerformClick()
-                                                End If
-                                            End Sub
-                    clicks.Start()
-                    f.Btn_Start.PerformClick()
-                End Using
-                Assert.Equal(3, stage)
-                Assert.InRange(frozen, 2, stoppedAt + 1)
-                Assert.Equal("No drawing", frozenText)
-                ' Stopped by hand after readings: the end message.
-                Assert.Equal({Res.EndMeas}, boxes.Texts.Skip(1))
-                Dim readings As Integer = CInt(f.Lbl_meascounts.Text)
-                Assert.InRange(readings, stoppedAt + 4, 199)
-                Dim values = MeasurementTests.CsvLines(Path.Combine(inst.Folder, "run.csv"), readings) _
-                    .SkipWhile(Function(l) Not l.StartsWith("DATE,TIME")).Skip(1).Select(Function(l) Double.Parse(l.Split(","c)(4), Globalization.CultureInfo.InvariantCulture))
-                Assert.Equal(values, Rows().Cast(Of DataRow)().Select(Function(r) CDbl(r(1))))
+        Start(Variable._MODEL.SM7110)
+        MeasurementTests.Measure("SM7110", Sub(f, boxes, csv)
+            f.Nud_Interval.Value = 100
+            f.Nud_Number_meas.Value = 200
+            ' What the user does while the run goes on, read on each tick: the chart's Stop once two
+            ' readings of the run are drawn (not the preview's ten), its Start three readings later,
+            ' the run's Stop once drawing resumed, between readings (a click during a reading's wait
+            ' for its reply would send Stop's own queries while that reply is due).
+            Dim c As Form_Chart = Forms.Form_Chart
+            Dim stage As Integer = 0, stoppedAt As Integer, frozen As Integer, frozenText As String = ""
+            Dim drawn = Function() If(c.Chart1.DataSource Is Nothing, 0, Rows().Count)
+            Using clicks As New Timer With {.Interval = 50}
+                AddHandler clicks.Tick, Sub()
+                                            Dim n As Integer = CInt(f.Lbl_meascounts.Text)
+                                            If stage = 0 AndAlso n >= 2 AndAlso drawn() >= 2 AndAlso drawn() <= n + 1 Then
+                                                c.Btn_stop.PerformClick()
+                                                stoppedAt = n
+                                                stage = 1
+                                            ElseIf stage = 1 AndAlso n >= stoppedAt + 3 Then
+                                                frozen = drawn()
+                                                frozenText = c.Lbl_DrawingTime.Text
+                                                c.Btn_Start.PerformClick()
+                                                stage = 2
+                                            ElseIf stage = 2 AndAlso drawn() > stoppedAt + 3 AndAlso Not Variable.flag_measure Then
+                                                stage = 3
+                                                f.Btn_Stop.PerformClick()
+                                            End If
+                                        End Sub
+                clicks.Start()
+                f.Btn_Start.PerformClick()
+            End Using
+            Assert.Equal(3, stage)
+            Assert.InRange(frozen, 2, stoppedAt + 1)
+            Assert.Equal("No drawing", frozenText)
+            ' Stopped by hand after readings: the end message.
+            Assert.Equal({Res.EndMeas}, boxes.Texts.Skip(1))
+            Dim readings As Integer = CInt(f.Lbl_meascounts.Text)
+            Assert.InRange(readings, stoppedAt + 4, 199)
+            Dim values = MeasurementTests.CsvLines(csv, readings).SkipWhile(Function(l) Not l.StartsWith("DATE,TIME")).Skip(1) _
+                .Select(Function(l) Double.Parse(l.Split(","c)(4), Globalization.CultureInfo.InvariantCulture))
+            Assert.Equal(values, Rows().Cast(Of DataRow)().Select(Function(r) CDbl(r(1))))
 
-                Forms.Form_ChartSet.Cbx_X_MAXMIN.SelectedIndex = 1
-                Forms.Form_ChartSet.Cbx_Y_MAXMIN.SelectedIndex = 1
-                c.chart()
-                Assert.False(Double.IsNaN(c.Chart1.ChartAreas(0).AxisX.Maximum))
-                c.Btn_AutoScale.PerformClick()
-                For Each axis As Axis In {c.Chart1.ChartAreas(0).AxisX, c.Chart1.ChartAreas(0).AxisY}
-                    Assert.True(Double.IsNaN(axis.Minimum) AndAlso Double.IsNaN(axis.Maximum))
-                Next
+            Forms.Form_ChartSet.Cbx_X_MAXMIN.SelectedIndex = 1
+            Forms.Form_ChartSet.Cbx_Y_MAXMIN.SelectedIndex = 1
+            c.chart()
+            Assert.False(Double.IsNaN(c.Chart1.ChartAreas(0).AxisX.Maximum))
+            c.Btn_AutoScale.PerformClick()
+            For Each axis As Axis In {c.Chart1.ChartAreas(0).AxisX, c.Chart1.ChartAreas(0).AxisY}
+                Assert.True(Double.IsNaN(axis.Minimum) AndAlso Double.IsNaN(axis.Maximum))
+            Next
 
-                dialogs.FilterIndex = 4
+            Dim image As String = Path.ChangeExtension(csv, ".png")
+            Using New Dialogs(image) With {.FilterIndex = 4}
                 c.Btn_Save.PerformClick()
-                Using saved As New Bitmap(Path.Combine(inst.Folder, "chart.png"))
-                    Assert.Equal(Imaging.ImageFormat.Png.Guid, saved.RawFormat.Guid)
-                End Using
-                Assert.Single(boxes.Texts.Skip(1))
-            Finally
-                f.Close()
-                SerialPort_Close()
-                Forms.Form_MEAS = Nothing
-                Forms.Form_Chart = Nothing
-            End Try
-        End Using
+            End Using
+            Using saved As New Bitmap(image)
+                Assert.Equal(Imaging.ImageFormat.Png.Guid, saved.RawFormat.Guid)
+            End Using
+            Assert.Single(boxes.Texts.Skip(1))
+        End Sub)
     End Sub
 
     <Fact>

@@ -133,7 +133,7 @@ Public Class MeasurementTests
     ''' output), runs body with message boxes answered OK and the save dialog answered with csv,
     ''' then closes the window.
     ''' </summary>
-    Private Sub Measure(ByVal model As String, ByVal body As Action(Of Form_MEAS, MessageBoxes, String))
+    Friend Shared Sub Measure(ByVal model As String, ByVal body As Action(Of Form_MEAS, MessageBoxes, String))
         Using inst As New InstrumentPort(model, "1E+9"), boxes As New MessageBoxes(DialogResult.OK)
             Dim csv As String = Path.Combine(inst.Folder, "run.csv")
             Using New Dialogs(csv)
