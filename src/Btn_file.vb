@@ -177,11 +177,11 @@ Public Class Btn_file
         strmR = New StreamReader(Me.Tbx_filename.Text, System.Text.Encoding.GetEncoding("shift_jis"))
 
         line = strmR.ReadLine()
-        sp_str = line.Split(","c)
+        sp_str = Split(line, ",")
         ' The first line must be a "#BRILAVEL" header whose second field names the model that
         ' matches Variable.Model (0, 1 or 2). For any other file, no command is sent, the error
         ' message is shown and flag_err_file stops the completion message.
-        If sp_str(0) = "#BRILAVEL" AndAlso ((sp_str(1) = "SM7420" And Variable.Model = 2) Or _
+        If sp_str(0) = "#BRILAVEL" AndAlso sp_str.Length > 1 AndAlso ((sp_str(1) = "SM7420" And Variable.Model = 2) Or _
                                      (sp_str(1) = "SM7110" And Variable.Model = 0) Or _
                                      (sp_str(1) = "SM7120" And Variable.Model = 1)) Then
             ' Before the panel section overwrites everything, take snapshots of the current group
@@ -290,10 +290,10 @@ Public Class Btn_file
         End If
         strmR.Close()
 
-        ' Re-apply the snapshots of unchecked groups. Sweep comes before Basic because
-        ' RestoreBasic routes :DISPLAY:MODE through CheckSweepMode, and that queries the sweep
-        ' state.
-        If Me.Cbx_Panel.Checked Then
+        ' Re-apply the snapshots of unchecked groups, which were taken only for an accepted file.
+        ' Sweep comes before Basic because RestoreBasic routes :DISPLAY:MODE through
+        ' CheckSweepMode, and that queries the sweep state.
+        If Me.Cbx_Panel.Checked And Not flag_err_file Then
             If (Variable.Model = 0 Or Variable.Model = 1) And Not Me.Cbx_Sweep.Checked Then
                 If Form_Backup.Flag_Sweep = True Then
                     Call Form_Backup.SetValues(m_Sweep)
@@ -329,11 +329,13 @@ Public Class Btn_file
         Call ProgressEndUpdate(prog_max)
 
         Call Form_MEAS.WriteDataAndLog(":HEAD OFF")
-        ' SyncSMset runs only when the last CheckOpc succeeds. Otherwise an error box is shown.
+        ' SyncSMset runs only when the last CheckOpc succeeds. Otherwise an error box is shown and
+        ' flag_err_file stops the completion message.
         If Form_Backup.CheckOpc() Then
             Call Form_MEAS.SyncSMset()
         Else
             MessageBox.Show("Setting Restore Error")
+            flag_err_file = True
         End If
 
     End Sub

@@ -145,7 +145,7 @@ Public Class Form_ChartList
         Dim list As New ArrayList
 
         For get_num = 0 To num - 1
-            If DataGridViewPlus1.Rows(get_num).Cells(1).Value Is Nothing Or DataGridViewPlus1.Rows(get_num).Cells(1).Value Is "" Then
+            If DataGridViewPlus1.Rows(get_num).Cells(1).Value Is Nothing Or Convert.ToString(DataGridViewPlus1.Rows(get_num).Cells(1).Value) = "" Then
 
             Else
                 If IsNumeric(DataGridViewPlus1.Rows(get_num).Cells(1).Value) Then
@@ -241,7 +241,7 @@ Public Class Form_ChartList
         Dim num_volt As String = ""
         For get_num = 0 To num - 1
             If Not DataGridViewPlus1.Rows(get_num).Cells(1).Value Is Nothing Then
-                num_volt += CStr(DataGridViewPlus1.Rows(get_num).Cells(1).Value) & vbCrLf
+                num_volt += Convert.ToString(DataGridViewPlus1.Rows(get_num).Cells(1).Value) & vbCrLf
             End If
         Next
         sw.Write(num_volt)
@@ -346,7 +346,7 @@ Public Class Form_ChartList
     Private Sub Cbx_Limit_ON_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles Cbx_Limit_ON.CheckedChanged
         If Cbx_Limit_ON.Checked Then
             If IsNumeric(Tbx_Limit.Text) Then
-                Limit = Decimal.Parse(Tbx_Limit.Text, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowDecimalPoint Or NumberStyles.AllowExponent)
+                Limit = Decimal.Parse(Tbx_Limit.Text, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowLeadingSign Or NumberStyles.AllowThousands Or NumberStyles.AllowDecimalPoint Or NumberStyles.AllowExponent)
                 ' A zero limit would collapse the band to a single value, so it is rejected.
                 If Limit = 0 Then
                     MsgBox(My.Resources.Err_Limit_Value, MsgBoxStyle.MsgBoxSetForeground)
@@ -435,10 +435,11 @@ Public Class Form_ChartList
             DataGridViewPlus1.Rows.Add(str4, "")
         End If
 
-        ' Each selected row gets a blank inserted above it. A row is appended, then the column 1
-        ' values are swapped downward until the blank reaches total_row. Column 0 is not swapped,
-        ' so the numbering stays in order.
-        For total_row = 0 To s.Count - 1
+        ' Each selected row gets a blank inserted above it, the last first, so that no insertion
+        ' moves a row still to come. A row is appended, then the column 1 values are swapped
+        ' downward until the blank reaches total_row. Column 0 is not swapped, so the numbering
+        ' stays in order.
+        For total_row = s.Count - 1 To 0 Step -1
             If s(total_row) = "O" Then
                 Dim str5 As Integer = DataGridViewPlus1.Rows.Count
                 Dim str6 As String = str5.ToString("D4")

@@ -171,10 +171,11 @@ Partial Public Class Form_MEAS
     End Sub
 
     Private Sub Form_LCR_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        ' The chart form is hidden rather than closed. The list form is closed.
+        ' The chart form is hidden rather than closed. The list form is closed. A run still going
+        ' is stopped.
         Form_Chart.Visible = False
         Form_ChartList.Close()
-        StopMeasure()
+        If Variable.flag_Start Then StopMeasure()
     End Sub
 
     Private Sub SELF_CALIBRATION_Check()

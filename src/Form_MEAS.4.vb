@@ -764,13 +764,14 @@ Partial Public Class Form_MEAS
         Else
             GetModel(Data)
             Data_Division = Split(Data, ",")
+            If Data_Division.Length < 4 Then ReDim Preserve Data_Division(3)
         End If
 
         '01 SM7110-01 Ver 1.10 P
         VersionMain = Data_Division(3)
 
         ' Field 1 of the *IDN? reply picks the model and voltage limit: 1000, 2000 or 5000. Field
-        ' 3 becomes VersionMain, which TrgMeas parses. The reply needs at least 4 fields.
+        ' 3 becomes VersionMain, which TrgMeas parses. A reply of fewer fields names no model.
         If Data_Division(1) = ModelStr(_MODEL.SM7110) Then
             Model = _MODEL.SM7110
             Lbl_Device_ID.Text = Data

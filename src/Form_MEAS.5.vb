@@ -240,6 +240,7 @@ Partial Public Class Form_MEAS
         Dim val As String = ""
         SyncSequenceTime = GetSequenceTime(no, val)
         Dim line() As String = Split(val, ",")
+        If line.Length < 5 Then Exit Function
         Nud_Discharge1.Value = line(1).StringToDecimal
         Nud_Charge.Value = line(2).StringToDecimal
         Nud_Measurement.Value = line(3).StringToDecimal
@@ -332,7 +333,7 @@ Partial Public Class Form_MEAS
     Public Function CheckTerminator() As Boolean
         Dim val As String = ""
         CheckTerminator = GetTerminator(val)
-        If val.Length > 4 Then
+        If val.Length > 18 Then
             val = val.Substring(19)
         End If
         If CheckTerminator = True Then

@@ -773,12 +773,11 @@ Partial Public Class Form_Setting
         ' selected channel is taken. GetSelectedChannel is 1-based. For example, a reply of
         ' 1,0,1,1 with channel 2 selected gives 0. A channel number beyond the number of fields
         ' throws IndexOutOfRangeException.
-        If (Model = 2) Then
+        If (Model = 2 And res) Then
             val = val.Split(","c)(CInt(Form_MEAS.GetSelectedChannel()) - 1)
         End If
-        ' Only an exact "0" shows NG. Any other reply, including one from a failed query, shows
-        ' OK.
-        If (val = "0") Then
+        ' A failed query or an exact "0" shows NG. Any other reply shows OK.
+        If (Not res Or val = "0") Then
             Lbl_Result.Text = "NG"
             Lbl_Result.ForeColor = Color.Red
         Else

@@ -78,7 +78,6 @@ Module GPIB
             If (GpibDevice.GetCurrentStatus() And 256) = 0 Then
                 rcvdata = "Error"
                 MsgBox(ex.Message)
-                rcvdata = blnRC
                 blnRC = False
 
             End If
@@ -98,14 +97,14 @@ Module GPIB
         Try
 
             Do
-                ' Each read asks for up to RecvLength bytes, and LastCount says how many actually
-                ' arrived.
-                tmp = GpibDevice.ReadByteArray(RecvLength)
+                ' Each read asks for up to the bytes still missing, and LastCount says how many
+                ' actually arrived.
+                tmp = GpibDevice.ReadByteArray(RemainDataCount)
                 For TmpIndex = 0 To GpibDevice.LastCount - 1
                     RecvData(RecvBufferIndex + TmpIndex) = tmp(TmpIndex)
                 Next
-                RecvBufferIndex = RecvBufferIndex + RemainDataCount
-                RemainDataCount = RemainDataCount - RemainDataCount
+                RecvBufferIndex = RecvBufferIndex + GpibDevice.LastCount
+                RemainDataCount = RemainDataCount - GpibDevice.LastCount
                 If RecvBufferIndex = RecvLength Then
                     Exit Do
                 End If

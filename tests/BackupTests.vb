@@ -97,7 +97,7 @@ Public Class BackupTests
             Connect(inst)
             Try
                 Dim file As String = Path.Combine(inst.Folder, "x.bak")
-                For Each first As String In {"#BRILAVEL,SM7110,123456789,V2.20", ":SPEED FAST"}
+                For Each first As String In {"#BRILAVEL,SM7110,123456789,V2.20", ":SPEED FAST", "#BRILAVEL"}
                     IO.File.WriteAllLines(file, {first, "#[Basic]" & Dashes, ":SPEED FAST"})
                     boxes.Texts.Clear()
                     Restore(file)

@@ -117,6 +117,11 @@ Public Class ConnectionTests
                 Assert.Equal({"A", "300", "SLOW", "0.15", "20nA", "OFF", "HOLD", "10", "HIZ", "ON", "SEQUENCE", "3", "3,1.5,1,1,0"},
                              {":MEAS:MODE?", ":VOLT?", ":SPEE?", ":DEL?", ":RANG?", ":RANG:AUTO?", ":AVER?", ":AVER:COUN?", ":STOP:COND?",
                               ":SEQ:STAT?", ":DISP:MODE?", ":SEQ:NUMB?", ":SEQ:TIME? 3"}.Select(AddressOf Ask))
+
+                ' The instrument's line gone: a number change that gets no sequence times keeps those shown.
+                SerialPort_Close()
+                m.Nud_Sequence_Num.Value = 4
+                Assert.Equal(1.5D, m.Nud_Discharge1.Value)
             End Sub))
         End Using
     End Sub

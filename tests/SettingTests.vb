@@ -134,6 +134,12 @@ Public Class SettingTests
                         f.Cbx_ChargeLimit.SelectedIndex = 1
                         Assert.Equal("5mA", Query(":CHAR:LIM:CURR?"))
                         Assert.Empty(boxes.Texts)
+
+                        ' The instrument's line gone: a contact check that got no answer is no OK.
+                        SerialPort_Close()
+                        f.Tab_setting.SelectedTab = f.Tab_CCHECK
+                        f.Btn_Contact.PerformClick()
+                        Assert.Equal("NG", f.Lbl_Result.Text)
                     End Sub)
             Finally
                 Forms.Form_MEAS.Close()

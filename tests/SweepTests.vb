@@ -121,23 +121,28 @@ Public Class SweepTests
         l.Btn_AutoSet.PerformClick()
         Assert.Equal({"100.0", "200.0", "300.0", "400.0", "500.0"}, Values(l))
 
-        SelectCell(l, 2, 0)
+        ' A blank above each selected row.
+        SelectCell(l, 1, 0)
+        l.DataGridViewPlus1.Rows(3).Cells(1).Selected = True
         l.Btn_Add.PerformClick()
-        Assert.Equal({"100.0", "200.0", "", "300.0", "400.0", "500.0"}, Values(l))
-        Assert.Equal({"0001", "0002", "0003", "0004", "0005", "0006"}, Numbers(l))
+        Assert.Equal({"100.0", "", "200.0", "300.0", "", "400.0", "500.0"}, Values(l))
+        Assert.Equal({"0001", "0002", "0003", "0004", "0005", "0006", "0007"}, Numbers(l))
         SelectCell(l, 3, 1)
         l.Btn_Delete.PerformClick()
-        Assert.Equal({"100.0", "200.0", "", "400.0", "500.0"}, Values(l))
-        Assert.Equal({"0001", "0002", "0003", "0004", "0005"}, Numbers(l))
+        Assert.Equal({"100.0", "", "200.0", "", "400.0", "500.0"}, Values(l))
+        Assert.Equal({"0001", "0002", "0003", "0004", "0005", "0006"}, Numbers(l))
         SelectCell(l, 0, 1)
         l.GetType().GetMethod("DataGridViewPlus1_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance) _
             .Invoke(l, {l.DataGridViewPlus1, New KeyEventArgs(Keys.Delete)})
-        Assert.Equal({"", "200.0", "", "400.0", "500.0"}, Values(l))
+        Assert.Equal({"", "", "200.0", "", "400.0", "500.0"}, Values(l))
         Using boxes As New MessageBoxes(DialogResult.Yes)
             l.Btn_Clear.PerformClick()
         End Using
         Assert.Empty(Values(l))
 
+        ' A limit with a thousands separator, then one in exponent form.
+        SetLimit("2,000", 20)
+        Assert.Equal(1600D, l.Limit_Under)
         SetLimit("2E-7", 20)
         Assert.Equal(1.6E-7D, l.Limit_Under)
         Assert.Equal("2.400000E-007", l.Tbx_Limit_Over.Text)
