@@ -839,9 +839,9 @@ Partial Public Class Form_MEAS
     Public Sub Convert4chQuery(ByRef val As String)
         '余分なデータを除く
         If Model = _MODEL.SM7420 Then
-            ' Drops the first two characters of an SM7080 reply. A reply shorter than 2 characters
-            ' throws.
-            val = val.Substring(2)
+            ' Drops the first two characters of an SM7080 reply. A shorter reply, as from a failed
+            ' query, is left as it is.
+            If val.Length >= 2 Then val = val.Substring(2)
         End If
     End Sub
 

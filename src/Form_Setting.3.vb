@@ -132,9 +132,10 @@ Partial Public Class Form_Setting
 
         ret = Form_MEAS.GetParameter(cmd, response)
 
-        ' The reply is converted before it is split. It must then hold upper and lower separated
-        ' by a comma, or the index (1) throws.
+        ' The reply is converted before it is split. Without upper and lower separated by a
+        ' comma, as from a failed query, upper and lower are left as they are.
         Form_MEAS.Convert4chQuery(response)
+        If response.Split(","c).Length < 2 Then Return ret
 
         upper = response.Split(",")(0)
         lower = response.Split(",")(1)
@@ -214,8 +215,9 @@ Partial Public Class Form_Setting
 
         ret = Form_MEAS.GetParameter(command, result)
 
-        ' The first field of the reply is skipped. Status and times come from fields 1 and 2, so a
-        ' reply with fewer than three fields throws.
+        ' The first field of the reply is skipped. Status and times come from fields 1 and 2; a
+        ' reply with fewer than three fields, as from a failed query, leaves them as they are.
+        If result.Split(","c).Length < 3 Then Return ret
         val = result.Split(",")(1)
         val2 = result.Split(",")(2)
 

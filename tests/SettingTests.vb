@@ -105,6 +105,15 @@ Public Class SettingTests
                         Assert.True(f.Rbtn_CH1.Checked)
                         Assert.Equal({4D, 0D, 1D}, {f.Nud_MeasDigit.Value, f.Nud_Delay.Value, f.Nud_Cable.Value})
                         Assert.Equal({"INTERNAL", "1", "OFF"}, {f.Cbx_Trigger.Text, f.Cbx_Daoutput.Text, f.Cbx_TrigEdge.Text})
+
+                        ' The instrument's line gone: a change that cannot be read back gives the errors, and the choice stays.
+                        SerialPort_Close()
+                        boxes.Texts.Clear()
+                        f.Tab_setting.SelectedTab = f.Tab_CCHECK
+                        f.Cbx_Freq.SelectedIndex = 1
+                        Assert.Contains(SMSampleApplication.My.Resources.CommandError, boxes.Texts)
+                        Assert.Equal(1, f.Cbx_Freq.SelectedIndex)
+                        Assert.True(SerialPor_Open(inst.PortName, 9600))
                     End Sub)
             Finally
                 Forms.Form_MEAS.Close()
@@ -140,6 +149,12 @@ Public Class SettingTests
                         f.Tab_setting.SelectedTab = f.Tab_CCHECK
                         f.Btn_Contact.PerformClick()
                         Assert.Equal("NG", f.Lbl_Result.Text)
+                        ' Comparator changes that cannot be read back give the errors, not a crash.
+                        f.Tab_setting.SelectedTab = f.Tab_COMP
+                        f.Cbx_CompBeepHi.SelectedIndex = 2
+                        f.Tbx_UpperLimit.Text = "1E+3"
+                        f.Cbx_UpperLimit.SelectedIndex = 1
+                        Assert.Contains(SMSampleApplication.My.Resources.CommandError, boxes.Texts)
                     End Sub)
             Finally
                 Forms.Form_MEAS.Close()
