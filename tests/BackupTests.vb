@@ -108,6 +108,25 @@ Public Class BackupTests
                 IO.File.WriteAllLines(file, {"#BRILAVEL,SM7420,123456789,V2.20", "#[Basic]" & Dashes, ":SPEED FAST"})
                 Restore(file)
                 Assert.Equal("FAST", Query(":SPEE?"))
+
+                ' Panels without Basic, then another model's file in the same window: the refused file
+                ' re-applies none of the settings the first restore kept aside.
+                Dim other As String = Path.Combine(inst.Folder, "other.bak")
+                IO.File.WriteAllLines(file, {"#BRILAVEL,SM7420,123456789,V2.20", "#[PANEL]01" & Dashes, ":PANEL:SAVE 1", "#[Basic]" & Dashes, ":SPEED FAST"})
+                IO.File.WriteAllLines(other, {"#BRILAVEL,SM7110,123456789,V2.20", "#[PANEL]01" & Dashes, ":PANEL:SAVE 1", "#[Basic]" & Dashes, ":SPEED FAST"})
+                Dim f As Btn_file = Forms.Btn_file
+                Using New Dialogs(file, other)
+                    Dialogs.WhileShown(f, AddressOf Forms.Form_MEAS.RestoreToolStripMenuItem.PerformClick,
+                                       Sub()
+                                           For Each speed As String In {"MED", "SLOW"}
+                                               f.Button1.PerformClick()
+                                               f.Cbx_Basic.Checked = False
+                                               Send(":SPEE " & speed)
+                                               f.Btn_restore.PerformClick()
+                                           Next
+                                       End Sub)
+                End Using
+                Assert.Equal("SLOW", Query(":SPEE?"))
             Finally
                 Disconnect()
             End Try
