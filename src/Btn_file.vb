@@ -181,9 +181,9 @@ Public Class Btn_file
         ' The first line must be a "#BRILAVEL" header whose second field names the model that
         ' matches Variable.Model (0, 1 or 2). For any other file, no command is sent, the error
         ' message is shown and flag_err_file stops the completion message.
-        If sp_str(0) = "#BRILAVEL" AndAlso sp_str.Length > 1 AndAlso ((sp_str(1) = "SM7420" And Variable.Model = 2) Or _
-                                     (sp_str(1) = "SM7110" And Variable.Model = 0) Or _
-                                     (sp_str(1) = "SM7120" And Variable.Model = 1)) Then
+        If sp_str(0) = "#BRILAVEL" AndAlso sp_str.Length > 1 AndAlso ((sp_str(1) = "SM7420" And Variable.Model = Variable._MODEL.SM7420) Or _
+                                     (sp_str(1) = "SM7110" And Variable.Model = Variable._MODEL.SM7110) Or _
+                                     (sp_str(1) = "SM7120" And Variable.Model = Variable._MODEL.SM7120)) Then
             ' Before the panel section overwrites everything, take snapshots of the current group
             ' values. Groups the operator left unchecked are re-applied from these snapshots after
             ' the file has been sent.
@@ -191,13 +191,13 @@ Public Class Btn_file
                 Call Form_Backup.GetValues(m_Measset)
                 Call Form_Backup.GetValues(m_Basicset)
                 ' Only models 0 and 1 have Sequence and Sweep groups to snapshot.
-                If Variable.Model = 0 Or Variable.Model = 1 Then
+                If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
                     Call Form_Backup.GetValues(m_Sequenceset)
                     If Form_Backup.Flag_Sweep = True Then
                         Call Form_Backup.GetValues(m_Sweep)
                     End If
 
-                ElseIf Variable.Model = 2 Then
+                ElseIf Variable.Model = Variable._MODEL.SM7420 Then
 
                 End If
                 Call Form_Backup.GetValues(m_Cchkset)
@@ -247,11 +247,11 @@ Public Class Btn_file
                     End If
                 ElseIf flag AndAlso line.IndexOf(":") = 0 Then
                     If line.IndexOf(":SPEED") = 0 Then
-                        If Variable.Model = 0 Or Variable.Model = 1 Then
+                        If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
                             ' The :RANGE command is written before the :SPEED line itself. Model 2
                             ' takes the two-argument form.
                             Call Form_MEAS.WriteDataAndLog(":RANGE 20nA")
-                        ElseIf Variable.Model = 2 Then
+                        ElseIf Variable.Model = Variable._MODEL.SM7420 Then
                             Call Form_MEAS.WriteDataAndLog(":RANGE 0,20nA")
                         End If
                     End If
@@ -294,18 +294,18 @@ Public Class Btn_file
         ' Sweep comes before Basic because RestoreBasic routes :DISPLAY:MODE through
         ' CheckSweepMode, and that queries the sweep state.
         If Me.Cbx_Panel.Checked And Not flag_err_file Then
-            If (Variable.Model = 0 Or Variable.Model = 1) And Not Me.Cbx_Sweep.Checked Then
+            If (Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120) And Not Me.Cbx_Sweep.Checked Then
                 If Form_Backup.Flag_Sweep = True Then
                     Call Form_Backup.SetValues(m_Sweep)
                 End If
-            ElseIf Variable.Model = 2 Then
+            ElseIf Variable.Model = Variable._MODEL.SM7420 Then
 
             End If
             If Not Me.Cbx_Meas.Checked Then
                 Call Form_Backup.SetValues(m_Measset)
             End If
 
-            If (Variable.Model = 0 Or Variable.Model = 1) And Not Me.Cbx_Sequence.Checked Then
+            If (Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120) And Not Me.Cbx_Sequence.Checked Then
                 Call Form_Backup.SetValues(m_Sequenceset)
             End If
 

@@ -373,7 +373,7 @@ Public Class Form_Backup
         Dim max As Integer = key_ary.Length
         For i = 1 To max
             'キーを使って、コマンド発行、値を変数に格納
-            Form_MEAS.WriteReadDataAndLog(key_ary(i - 1), ret_val, 5000, True)
+            Form_MEAS.WriteReadDataAndLog(key_ary(i - 1), ret_val, TimeoutDefault, True)
             ' The key list is copied first, so only values are replaced and the key set never
             ' changes during the loop.
             dic.Item(key_ary(i - 1)) = ret_val
@@ -457,7 +457,7 @@ Public Class Form_Backup
             ' with the combined panel dictionary, then followed by a save command so that
             ' replaying the file stores it back into slot i.
             For i = 1 To 10
-                Form_MEAS.WriteReadDataAndLog(":PAN:SAVE? " & i.ToString, ret_val, 5000, True) 'Panel Exist?
+                Form_MEAS.WriteReadDataAndLog(":PAN:SAVE? " & i.ToString, ret_val, TimeoutDefault, True) 'Panel Exist?
                 If (ret_val = "1") Then
                     Form_MEAS.WriteDataAndLog(":PAN:LOAD " & i.ToString) 'Panel Load
                     ' The slot is written two-digit, e.g. "#[PANEL]01----".
@@ -465,7 +465,7 @@ Public Class Form_Backup
                     Call GetValues(m_MeassetPanel)
                     Call WriteValues(m_MeassetPanel, fp)
                     fp.Write(":PANEL:SAVE " & i.ToString & vbCrLf)
-                    Form_MEAS.WriteReadDataAndLog(":PAN:NAME? " & i.ToString & vbCrLf, ret_val, 5000, True)
+                    Form_MEAS.WriteReadDataAndLog(":PAN:NAME? " & i.ToString & vbCrLf, ret_val, TimeoutDefault, True)
                     fp.Write(ret_val & vbCrLf)
                     ' NoPanel becomes True when at least one panel was loaded, which is the case
                     ' where the live settings must be restored.
@@ -620,7 +620,7 @@ Public Class Form_Backup
     ''' </summary>
     Private Sub Mode_Limit(ByVal fp As System.IO.StreamWriter)
         Dim mode As String = ""
-        Form_MEAS.WriteReadDataAndLog(":MEAS:MODE? ", mode, 5000, True)
+        Form_MEAS.WriteReadDataAndLog(":MEAS:MODE? ", mode, TimeoutDefault, True)
         fp.Write(mode & vbCrLf)
 
         Call GetValues(m_Comp_limitset)
@@ -644,10 +644,10 @@ Public Class Form_Backup
     End Sub
     Private Sub SweepAutoSet(ByVal fp As System.IO.StreamWriter)
         Dim ret As String = ""
-        Form_MEAS.WriteReadDataAndLog(":SWEep:AUTOlist:STEP?", ret, 5000, True)
+        Form_MEAS.WriteReadDataAndLog(":SWEep:AUTOlist:STEP?", ret, TimeoutDefault, True)
         ' Both auto values are written as "#" lines, e.g. "#AUTO SET(<reply>)".
         fp.Write("#AUTO SET(" & ret & ")" & vbCrLf)
-        Form_MEAS.WriteReadDataAndLog(":SWEep:AUTOlist:NUMBer?", ret, 5000, True)
+        Form_MEAS.WriteReadDataAndLog(":SWEep:AUTOlist:NUMBer?", ret, TimeoutDefault, True)
         fp.Write("#AUTO SET(" & ret & ")" & vbCrLf)
     End Sub
 

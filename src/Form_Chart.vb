@@ -39,7 +39,7 @@ Public Class Form_Chart
         Form_ChartSet.Cbx_Y4_Enable.Checked = My.Settings.Cbx_Y4_Enable
 
         '掃引測定でOutputVoltageReturnが選択されている場合、Forwardは描画''
-        If Variable.Model = 0 Or Variable.Model = 1 Then
+        If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
             ' For models 0 and 1, the forward series is forced on unless a sweep uses reverse
             ' setting 0. In that case, and for model 2, the saved enable state is kept.
             If Form_MEAS.Sweep_mode.Checked Then
@@ -71,15 +71,15 @@ Public Class Form_Chart
     Public mode_number As Integer = 0
     Private Sub setingGraph()
         If Variable.Mode = "R" Then
-            mode_number = 0
+            mode_number = _MODE.R
         ElseIf Variable.Mode = "A" Then
-            mode_number = 1
+            mode_number = _MODE.A
         ElseIf Variable.Mode = "RS" Then
-            mode_number = 2
+            mode_number = _MODE.RS
         ElseIf Variable.Mode = "RV" Then
-            mode_number = 3
+            mode_number = _MODE.RV
         ElseIf Variable.Mode = "RL" Then
-            mode_number = 4
+            mode_number = _MODE.RL
         End If
 
         Chart1.DataBind()
@@ -245,7 +245,7 @@ Public Class Form_Chart
             newDatatable.Columns.Add("Limit Under", Type.GetType("System.Double"))
 
         Else
-            If Variable.Model = 2 Then
+            If Variable.Model = Variable._MODEL.SM7420 Then
                 newDatatable.Columns.Add(mode_name(mode_number), Type.GetType("System.Double"))
                 newDatatable.Columns.Add("Measured Value(CH1)", Type.GetType("System.Double"))
                 newDatatable.Columns.Add("Measured Value(CH2)", Type.GetType("System.Double"))
@@ -304,7 +304,7 @@ Public Class Form_Chart
                     newDataRow(3) = Form_ChartList.Limit_Over
                     newDataRow(4) = Form_ChartList.Limit_Under
                 Else
-                    If Variable.Model = 2 Then
+                    If Variable.Model = Variable._MODEL.SM7420 Then
                         newDataRow(0) = meas_chart_list_x(i)
                         Dim k As Integer = 1
                         '４ｃｈ測定の場合'
@@ -415,38 +415,38 @@ Public Class Form_Chart
         '測定軸'
         If Form_MEAS.Sweep_mode.Checked Then
             With Chart1
-                .Series(columnName_Sweep(1)).YAxisType = AxisType.Primary
-                .Series(columnName_Sweep(1)).Color = Form_ChartSet.Btn_Y1_color.BackColor
-                .Series(columnName_Sweep(1)).BorderWidth = 3
-                .Series(columnName_Sweep(1)).MarkerStyle = MarkerStyle.Square
-                .Series(columnName_Sweep(1)).MarkerSize = 5
+                .Series(columnName_Sweep(GlobalConst.Y1)).YAxisType = AxisType.Primary
+                .Series(columnName_Sweep(GlobalConst.Y1)).Color = Form_ChartSet.Btn_Y1_color.BackColor
+                .Series(columnName_Sweep(GlobalConst.Y1)).BorderWidth = 3
+                .Series(columnName_Sweep(GlobalConst.Y1)).MarkerStyle = MarkerStyle.Square
+                .Series(columnName_Sweep(GlobalConst.Y1)).MarkerSize = 5
 
                 If Form_ChartSet.Cbx_Y_scale.SelectedIndex = 1 Then
-                    .Series(columnName_Sweep(1)).LegendText = "Output Voltage\nForward And Return"
+                    .Series(columnName_Sweep(GlobalConst.Y1)).LegendText = "Output Voltage\nForward And Return"
                 Else
-                    .Series(columnName_Sweep(1)).LegendText = "Output Voltage Forward"
+                    .Series(columnName_Sweep(GlobalConst.Y1)).LegendText = "Output Voltage Forward"
                 End If
 
             End With
 
         Else
-            If Variable.Model = 2 Then
+            If Variable.Model = Variable._MODEL.SM7420 Then
                 With Chart1
-                    .Series(columnName_Interval_4CH(1)).YAxisType = AxisType.Primary
-                    .Series(columnName_Interval_4CH(1)).Color = Form_ChartSet.Btn_Y1_color.BackColor
-                    .Series(columnName_Interval_4CH(1)).BorderWidth = 3
-                    .Series(columnName_Interval_4CH(1)).MarkerStyle = MarkerStyle.Square
-                    .Series(columnName_Interval_4CH(1)).MarkerSize = 5
+                    .Series(columnName_Interval_4CH(GlobalConst.Y1)).YAxisType = AxisType.Primary
+                    .Series(columnName_Interval_4CH(GlobalConst.Y1)).Color = Form_ChartSet.Btn_Y1_color.BackColor
+                    .Series(columnName_Interval_4CH(GlobalConst.Y1)).BorderWidth = 3
+                    .Series(columnName_Interval_4CH(GlobalConst.Y1)).MarkerStyle = MarkerStyle.Square
+                    .Series(columnName_Interval_4CH(GlobalConst.Y1)).MarkerSize = 5
                 End With
 
             Else
                 '通常測定
                 With Chart1
-                    .Series(columnName_Interval(1)).YAxisType = AxisType.Primary
-                    .Series(columnName_Interval(1)).Color = Form_ChartSet.Btn_Y1_color.BackColor
-                    .Series(columnName_Interval(1)).BorderWidth = 3
-                    .Series(columnName_Interval(1)).MarkerStyle = MarkerStyle.Square
-                    .Series(columnName_Interval(1)).MarkerSize = 5
+                    .Series(columnName_Interval(GlobalConst.Y1)).YAxisType = AxisType.Primary
+                    .Series(columnName_Interval(GlobalConst.Y1)).Color = Form_ChartSet.Btn_Y1_color.BackColor
+                    .Series(columnName_Interval(GlobalConst.Y1)).BorderWidth = 3
+                    .Series(columnName_Interval(GlobalConst.Y1)).MarkerStyle = MarkerStyle.Square
+                    .Series(columnName_Interval(GlobalConst.Y1)).MarkerSize = 5
                 End With
 
             End If
@@ -480,22 +480,22 @@ Public Class Form_Chart
     ''' </summary>
     Sub chart_AxisY2()
 
-        If Variable.Model = 2 Then
+        If Variable.Model = Variable._MODEL.SM7420 Then
             With Chart1
-                .Series(columnName_Interval_4CH(2)).YAxisType = AxisType.Primary
-                .Series(columnName_Interval_4CH(2)).Color = Form_ChartSet.Btn_Y2_color.BackColor
-                .Series(columnName_Interval_4CH(2)).BorderWidth = 3
-                .Series(columnName_Interval_4CH(2)).MarkerStyle = MarkerStyle.Circle
-                .Series(columnName_Interval_4CH(2)).MarkerSize = 5
+                .Series(columnName_Interval_4CH(GlobalConst.Y2)).YAxisType = AxisType.Primary
+                .Series(columnName_Interval_4CH(GlobalConst.Y2)).Color = Form_ChartSet.Btn_Y2_color.BackColor
+                .Series(columnName_Interval_4CH(GlobalConst.Y2)).BorderWidth = 3
+                .Series(columnName_Interval_4CH(GlobalConst.Y2)).MarkerStyle = MarkerStyle.Circle
+                .Series(columnName_Interval_4CH(GlobalConst.Y2)).MarkerSize = 5
             End With
 
         Else
             With Chart1
-                .Series(columnName_Sweep(2)).YAxisType = AxisType.Primary
-                .Series(columnName_Sweep(2)).Color = Form_ChartSet.Btn_Y2_color.BackColor
-                .Series(columnName_Sweep(2)).BorderWidth = 3
-                .Series(columnName_Sweep(2)).MarkerStyle = MarkerStyle.Circle
-                .Series(columnName_Sweep(2)).MarkerSize = 5
+                .Series(columnName_Sweep(GlobalConst.Y2)).YAxisType = AxisType.Primary
+                .Series(columnName_Sweep(GlobalConst.Y2)).Color = Form_ChartSet.Btn_Y2_color.BackColor
+                .Series(columnName_Sweep(GlobalConst.Y2)).BorderWidth = 3
+                .Series(columnName_Sweep(GlobalConst.Y2)).MarkerStyle = MarkerStyle.Circle
+                .Series(columnName_Sweep(GlobalConst.Y2)).MarkerSize = 5
             End With
 
         End If
@@ -506,22 +506,22 @@ Public Class Form_Chart
 
     Sub chart_AxisY3()
 
-        If Variable.Model = 2 Then
+        If Variable.Model = Variable._MODEL.SM7420 Then
             With Chart1
-                .Series(columnName_Interval_4CH(3)).YAxisType = AxisType.Primary
-                .Series(columnName_Interval_4CH(3)).Color = Form_ChartSet.Btn_Y3_color.BackColor
-                .Series(columnName_Interval_4CH(3)).BorderWidth = 3
-                .Series(columnName_Interval_4CH(3)).MarkerStyle = MarkerStyle.Circle
-                .Series(columnName_Interval_4CH(3)).MarkerSize = 5
+                .Series(columnName_Interval_4CH(GlobalConst.Y3)).YAxisType = AxisType.Primary
+                .Series(columnName_Interval_4CH(GlobalConst.Y3)).Color = Form_ChartSet.Btn_Y3_color.BackColor
+                .Series(columnName_Interval_4CH(GlobalConst.Y3)).BorderWidth = 3
+                .Series(columnName_Interval_4CH(GlobalConst.Y3)).MarkerStyle = MarkerStyle.Circle
+                .Series(columnName_Interval_4CH(GlobalConst.Y3)).MarkerSize = 5
             End With
 
         Else
             With Chart1
-                .Series(columnName_Sweep(3)).YAxisType = AxisType.Primary
-                .Series(columnName_Sweep(3)).Color = Form_ChartSet.Btn_Y3_color.BackColor
-                .Series(columnName_Sweep(3)).BorderWidth = 1
-                .Series(columnName_Sweep(3)).MarkerStyle = MarkerStyle.Circle
-                .Series(columnName_Sweep(3)).MarkerSize = 3
+                .Series(columnName_Sweep(GlobalConst.Y3)).YAxisType = AxisType.Primary
+                .Series(columnName_Sweep(GlobalConst.Y3)).Color = Form_ChartSet.Btn_Y3_color.BackColor
+                .Series(columnName_Sweep(GlobalConst.Y3)).BorderWidth = 1
+                .Series(columnName_Sweep(GlobalConst.Y3)).MarkerStyle = MarkerStyle.Circle
+                .Series(columnName_Sweep(GlobalConst.Y3)).MarkerSize = 3
             End With
 
         End If
@@ -532,22 +532,22 @@ Public Class Form_Chart
 
     Sub chart_AxisY4()
 
-        If Variable.Model = 2 Then
+        If Variable.Model = Variable._MODEL.SM7420 Then
             With Chart1
-                .Series(columnName_Interval_4CH(4)).YAxisType = AxisType.Primary
-                .Series(columnName_Interval_4CH(4)).Color = Form_ChartSet.Btn_Y4_color.BackColor
-                .Series(columnName_Interval_4CH(4)).BorderWidth = 3
-                .Series(columnName_Interval_4CH(4)).MarkerStyle = MarkerStyle.Circle
-                .Series(columnName_Interval_4CH(4)).MarkerSize = 5
+                .Series(columnName_Interval_4CH(GlobalConst.Y4)).YAxisType = AxisType.Primary
+                .Series(columnName_Interval_4CH(GlobalConst.Y4)).Color = Form_ChartSet.Btn_Y4_color.BackColor
+                .Series(columnName_Interval_4CH(GlobalConst.Y4)).BorderWidth = 3
+                .Series(columnName_Interval_4CH(GlobalConst.Y4)).MarkerStyle = MarkerStyle.Circle
+                .Series(columnName_Interval_4CH(GlobalConst.Y4)).MarkerSize = 5
             End With
 
         Else
             With Chart1
-                .Series(columnName_Sweep(4)).YAxisType = AxisType.Primary
-                .Series(columnName_Sweep(4)).Color = Form_ChartSet.Btn_Y4_color.BackColor
-                .Series(columnName_Sweep(4)).BorderWidth = 1
-                .Series(columnName_Sweep(4)).MarkerStyle = MarkerStyle.Circle
-                .Series(columnName_Sweep(4)).MarkerSize = 3
+                .Series(columnName_Sweep(GlobalConst.Y4)).YAxisType = AxisType.Primary
+                .Series(columnName_Sweep(GlobalConst.Y4)).Color = Form_ChartSet.Btn_Y4_color.BackColor
+                .Series(columnName_Sweep(GlobalConst.Y4)).BorderWidth = 1
+                .Series(columnName_Sweep(GlobalConst.Y4)).MarkerStyle = MarkerStyle.Circle
+                .Series(columnName_Sweep(GlobalConst.Y4)).MarkerSize = 3
             End With
 
         End If
@@ -642,39 +642,39 @@ Public Class Form_Chart
                 ' series.
                 If Form_MEAS.Cbx_Sweep_ReversAct.SelectedIndex = 0 Then
                     If Form_ChartSet.Cbx_Y_scale.SelectedIndex = 1 Then
-                        Chart1.Series(columnName_Sweep(2)).Enabled = False
+                        Chart1.Series(columnName_Sweep(GlobalConst.Y2)).Enabled = False
                     Else
-                        Chart1.Series(columnName_Sweep(2)).Enabled = True
+                        Chart1.Series(columnName_Sweep(GlobalConst.Y2)).Enabled = True
                     End If
                 Else
-                    Chart1.Series(columnName_Sweep(2)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y2)).Enabled = False
                 End If
 
                 If Form_ChartList.Cbx_Limit_ON.Checked Then
-                    Chart1.Series(columnName_Sweep(3)).Enabled = True
-                    Chart1.Series(columnName_Sweep(4)).Enabled = True
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y3)).Enabled = True
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y4)).Enabled = True
                 Else
-                    Chart1.Series(columnName_Sweep(3)).Enabled = False
-                    Chart1.Series(columnName_Sweep(4)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y3)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y4)).Enabled = False
                 End If
                 '掃引'
 
                 If Not Form_ChartSet.Cbx_Y1_Enable.Checked Then
-                    Chart1.Series(columnName_Sweep(1)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y1)).Enabled = False
                 End If
                 If Not Form_ChartSet.Cbx_Y2_Enable.Checked Then
-                    Chart1.Series(columnName_Sweep(2)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y2)).Enabled = False
                 End If
                 If Not Form_ChartSet.Cbx_Y3_Enable.Checked Then
-                    Chart1.Series(columnName_Sweep(3)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y3)).Enabled = False
                 End If
                 If Not Form_ChartSet.Cbx_Y4_Enable.Checked Then
-                    Chart1.Series(columnName_Sweep(4)).Enabled = False
+                    Chart1.Series(columnName_Sweep(GlobalConst.Y4)).Enabled = False
                 End If
 
             Else
 
-                If Variable.Model = 2 Then
+                If Variable.Model = Variable._MODEL.SM7420 Then
                     Dim k As Integer
                     For k = 1 To (dataSet.Tables(0).Columns.Count - 1)
                         Chart1.Series.Add(columnName_Interval_4CH(k))
@@ -691,16 +691,16 @@ Public Class Form_Chart
                     chart_AxisY4()
 
                     If Not Form_ChartSet.Cbx_Y1_Enable.Checked Then
-                        Chart1.Series(columnName_Interval_4CH(1)).Enabled = False
+                        Chart1.Series(columnName_Interval_4CH(GlobalConst.Y1)).Enabled = False
                     End If
                     If Not Form_ChartSet.Cbx_Y2_Enable.Checked Then
-                        Chart1.Series(columnName_Interval_4CH(2)).Enabled = False
+                        Chart1.Series(columnName_Interval_4CH(GlobalConst.Y2)).Enabled = False
                     End If
                     If Not Form_ChartSet.Cbx_Y3_Enable.Checked Then
-                        Chart1.Series(columnName_Interval_4CH(3)).Enabled = False
+                        Chart1.Series(columnName_Interval_4CH(GlobalConst.Y3)).Enabled = False
                     End If
                     If Not Form_ChartSet.Cbx_Y4_Enable.Checked Then
-                        Chart1.Series(columnName_Interval_4CH(4)).Enabled = False
+                        Chart1.Series(columnName_Interval_4CH(GlobalConst.Y4)).Enabled = False
                     End If
 
                 Else
@@ -717,14 +717,14 @@ Public Class Form_Chart
                     chart_AxisY1()
 
                     If Not Form_ChartSet.Cbx_Y1_Enable.Checked Then
-                        Chart1.Series(columnName_Interval(1)).Enabled = False
+                        Chart1.Series(columnName_Interval(GlobalConst.Y1)).Enabled = False
                     End If
 
                     ' In single-channel interval mode, series 2 to 4 are always hidden, whatever
                     ' the enable boxes say.
-                    Chart1.Series(columnName_Interval(2)).Enabled = False
-                    Chart1.Series(columnName_Interval(3)).Enabled = False
-                    Chart1.Series(columnName_Interval(4)).Enabled = False
+                    Chart1.Series(columnName_Interval(GlobalConst.Y2)).Enabled = False
+                    Chart1.Series(columnName_Interval(GlobalConst.Y3)).Enabled = False
+                    Chart1.Series(columnName_Interval(GlobalConst.Y4)).Enabled = False
                 End If
 
             End If

@@ -17,14 +17,14 @@ Public Class Form_ChartList
         Icon = My.Resources.SM
 
         'Valtage List
-        If (Model = 0) Then
+        If (Model = _MODEL.SM7110) Then
             Nud_Sweep_StartVolt1.Maximum = 1000
             Nud_Sweep_StartVolt2.Maximum = 1000
             ' The step range is symmetric so a STARTSTEP list can run downward.
             Nud_Sweep_StepVolt.Minimum = -1000
             Nud_Sweep_StopVolt.Maximum = 1000
             Nud_Sweep_StepVolt.Maximum = 1000
-        ElseIf (Model = 1) Then
+        ElseIf (Model = _MODEL.SM7120) Then
             Nud_Sweep_StartVolt1.Maximum = 2000
             Nud_Sweep_StartVolt2.Maximum = 2000
             Nud_Sweep_StepVolt.Minimum = -2000
@@ -283,7 +283,7 @@ Public Class Form_ChartList
             Nud_Sweep_StartVolt2.Value = My.Settings.Nud_Sweep_StartVolt2
             Nud_Sweep_StepVolt.Value = My.Settings.Nud_Sweep_StepVolt
             Nud_Sweep_NUM2.Value = My.Settings.Nud_Sweep_NUM2
-            If My.Settings.Gbx_AoutSetup = 0 Then
+            If My.Settings.Gbx_AoutSetup = _AOUTSETUP.LINEAR Then
                 RBtn_LINEAR.Checked = True
             Else
                 RBtn_LOG.Checked = True
@@ -305,9 +305,9 @@ Public Class Form_ChartList
         My.Settings.Nud_Sweep_StepVolt = Nud_Sweep_StepVolt.Value
         My.Settings.Nud_Sweep_NUM2 = Nud_Sweep_NUM2.Value
         If RBtn_LINEAR.Checked = True Then
-            My.Settings.Gbx_AoutSetup = 0
+            My.Settings.Gbx_AoutSetup = _AOUTSETUP.LINEAR
         Else
-            My.Settings.Gbx_AoutSetup = 1
+            My.Settings.Gbx_AoutSetup = _AOUTSETUP.LOG
         End If
 
     End Sub

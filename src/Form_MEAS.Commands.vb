@@ -45,7 +45,7 @@ Partial Public Class Form_MEAS
 
         If flag_Start = True Then
 
-            If Cbx_Sequence.SelectedIndex = 0 Or Model = _MODEL.SM7420 Then
+            If Cbx_Sequence.SelectedIndex = _OFF Or Model = _MODEL.SM7420 Then
                 WriteDataAndLog("*TRG")
             Else
                 If is3000series = False Then
@@ -56,7 +56,7 @@ Partial Public Class Form_MEAS
 
                     'Detect Release External IO
                     Do
-                        GetExtIoPin(5, Data1)
+                        GetExtIoPin(_EXT_IO_PIN.EOM, Data1)
                         If Data1 = "1" Then
                             Exit Do
                         End If
@@ -357,11 +357,11 @@ Partial Public Class Form_MEAS
         ' CheckedChanged fires for both the button turning off and the one turning on. The stored
         ' code is 0 for new Excel, 1 for Excel and 2 for CSV.
         If Rbtn_excelnew.Checked Then
-            My.Settings.Gbx_Output_setting = 0
+            My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.EXCEL_NEW_SHEET
         ElseIf Rbtn_excel.Checked Then
-            My.Settings.Gbx_Output_setting = 1
+            My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.EXCEL
         ElseIf Rbtn_csv.Checked Then
-            My.Settings.Gbx_Output_setting = 2
+            My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.CSV
         Else 'No Change
             Exit Sub
         End If
@@ -632,7 +632,7 @@ Partial Public Class Form_MEAS
     Function GetParameter(ByVal cmd() As String, ByRef rcv As String) As Boolean
         Dim isSuccess As Boolean
 
-        WriteReadDataAndLog(CreateCmd(cmd), rcv, 5000)
+        WriteReadDataAndLog(CreateCmd(cmd), rcv, TimeoutDefault)
         isSuccess = CheckCommandErr()
 
         If isSuccess = False Then
@@ -684,13 +684,13 @@ Partial Public Class Form_MEAS
         Dim Result As Boolean = False
 
         If Model = _MODEL.SM7420 Then
-            Result = WriteReadDataAndLog(":MEAS:RES? 0,246", val, 999999999)
+            Result = WriteReadDataAndLog(":MEAS:RES? 0,246", val, TimeoutForever)
         Else
-            If (Cbx_Sequence.SelectedIndex = 0) Or (cmdexist = False) Then
+            If (Cbx_Sequence.SelectedIndex = _OFF) Or (cmdexist = False) Then
                 'ノーマルもしくはコマンド未対応
-                Result = WriteReadDataAndLog(":MEAS:RES? 254", val, 999999999)
+                Result = WriteReadDataAndLog(":MEAS:RES? 254", val, TimeoutForever)
             Else
-                Result = WriteReadDataAndLog(":SEQ:MEAS? 254", val, 999999999)
+                Result = WriteReadDataAndLog(":SEQ:MEAS? 254", val, TimeoutForever)
 
                 ' This local stopwatch shadows the form's sw, so the time TrgMeas shows in Label37
                 ' keeps running across this wait.
@@ -711,7 +711,7 @@ Partial Public Class Form_MEAS
                 Loop
 
                 Do
-                    GetExtIoPin(5, IOValue)
+                    GetExtIoPin(_EXT_IO_PIN.EOM, IOValue)
                     If IOValue = "1" Then
                         Exit Do
                     End If

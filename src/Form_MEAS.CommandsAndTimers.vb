@@ -26,7 +26,7 @@ Partial Public Class Form_MEAS
     Public Function SyncAutoRange() As Boolean
         Dim val As String = ""
         SyncAutoRange = GetAutoRange(val)
-        Cbx_Range_auto.Checked = (val = OnOffStr(1))
+        Cbx_Range_auto.Checked = (val = OnOffStr(_ON))
     End Function
     Public Function SetRange(ByVal val As Integer) As Boolean
         Dim cmd(1) As String
@@ -104,7 +104,7 @@ Partial Public Class Form_MEAS
         Nud_Average_count.Value = val.StringToDecimal
     End Function
     Public Sub EnableAverageCount()
-        If Cbx_Average.SelectedIndex = 2 Then
+        If Cbx_Average.SelectedIndex = _AVERAGE.HOLD Then
             Nud_Average_count.Enabled = True
         Else
             Nud_Average_count.Enabled = False
@@ -165,7 +165,7 @@ Partial Public Class Form_MEAS
 
 
         cmd(0) = ":DISP:MODE"
-        If Cbx_Sequence.SelectedIndex = 0 Then
+        If Cbx_Sequence.SelectedIndex = _OFF Then
             cmd(1) = "NORM"
         Else
             cmd(1) = "SEQ"
@@ -193,11 +193,11 @@ Partial Public Class Form_MEAS
 
     End Function
     Public Sub EnableSequence()
-        Nud_Sequence_Num.Enabled = (Cbx_Sequence.SelectedIndex = 1)
-        Nud_Discharge1.Enabled = (Cbx_Sequence.SelectedIndex = 1)
-        Nud_Charge.Enabled = (Cbx_Sequence.SelectedIndex = 1)
-        Nud_Measurement.Enabled = (Cbx_Sequence.SelectedIndex = 1)
-        Nud_Discharge2.Enabled = (Cbx_Sequence.SelectedIndex = 1)
+        Nud_Sequence_Num.Enabled = (Cbx_Sequence.SelectedIndex = _ON)
+        Nud_Discharge1.Enabled = (Cbx_Sequence.SelectedIndex = _ON)
+        Nud_Charge.Enabled = (Cbx_Sequence.SelectedIndex = _ON)
+        Nud_Measurement.Enabled = (Cbx_Sequence.SelectedIndex = _ON)
+        Nud_Discharge2.Enabled = (Cbx_Sequence.SelectedIndex = _ON)
     End Sub
     Public Function SetSequenceNumber(ByVal val As Decimal) As Boolean
         Dim cmd(1) As String
@@ -287,7 +287,7 @@ Partial Public Class Form_MEAS
         If val = 0 Then
             cmd(1) = "NORM"
         Else
-            If Model = 2 Then
+            If Model = _MODEL.SM7420 Then
                 cmd(1) = "FULL"
             Else
                 cmd(1) = "SEQ"
@@ -327,7 +327,7 @@ Partial Public Class Form_MEAS
     End Function
 
     Public Function GetTerminator(ByRef val As String) As Boolean
-        Return WriteReadDataAndLog(":SYST:TERM?", val, 5000, True)
+        Return WriteReadDataAndLog(":SYST:TERM?", val, TimeoutDefault, True)
     End Function
 
     Public Function CheckTerminator() As Boolean
@@ -337,18 +337,18 @@ Partial Public Class Form_MEAS
             val = val.Substring(19)
         End If
         If CheckTerminator = True Then
-            If val = TerminatorStr(0) Then
-                terminator = 0
-            ElseIf val = TerminatorStr(1) Then
-                terminator = 1
+            If val = TerminatorStr(_TERM.LF) Then
+                terminator = _TERM.LF
+            ElseIf val = TerminatorStr(_TERM.CRLF) Then
+                terminator = _TERM.CRLF
             Else
-                terminator = 2
+                terminator = _TERM.ANY
             End If
         End If
     End Function
 
     Public Function GetESR(ByRef val As String) As Boolean
-        Return WriteReadData("*ESR?", val, 5000, True)
+        Return WriteReadData("*ESR?", val, TimeoutDefault, True)
     End Function
 
     Public Function CheckCommandErr() As Boolean
@@ -356,7 +356,7 @@ Partial Public Class Form_MEAS
         Dim ret As String = ""
         CheckCommandErr = GetESR(ret)
         If CheckCommandErr = True Then
-            If (ret.StringToInteger() And &H38) = 0 Then
+            If (ret.StringToInteger() And (ESR.CME Or ESR.EXE Or ESR.DDE)) = 0 Then
                 CheckCommandErr = True
             Else
                 CheckCommandErr = False
@@ -368,7 +368,7 @@ Partial Public Class Form_MEAS
     ''' Timer_RadioButton has been checked.
     ''' </summary>
     Private Sub Rbtn_Timer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rbtn_Timer.CheckedChanged
-        My.Settings.Gbx_Trigger_input = 0
+        My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.TIMER
         Form_ChartSet.Cbx_Y1_Enable.Checked = True
         Mode_BtnEnableDisable()
 
@@ -378,7 +378,7 @@ Partial Public Class Form_MEAS
     ''' Enter_key_RadioButton has been checked.
     ''' </summary>
     Private Sub Rbtn_Enter_key_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rbtn_Enter_key.CheckedChanged
-        My.Settings.Gbx_Trigger_input = 1
+        My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.ENTER_KEY
         Form_ChartSet.Cbx_Y1_Enable.Checked = True
         Mode_BtnEnableDisable()
     End Sub
@@ -387,9 +387,9 @@ Partial Public Class Form_MEAS
     ''' Sweep_mode_RadioButton has been checked.
     ''' </summary>
     Private Sub Sweep_mode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sweep_mode.CheckedChanged
-        My.Settings.Gbx_Trigger_input = 3
+        My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.SWEEP
         Form_ChartSet.Btn_Y2_color.Enabled = True
-        Cbx_Sequence.SelectedIndex = 0
+        Cbx_Sequence.SelectedIndex = _OFF
         Mode_BtnEnableDisable()
     End Sub
 
@@ -454,14 +454,14 @@ Partial Public Class Form_MEAS
     ''' Time Unit millisecond Radiobutton has been checked.
     ''' </summary> 
     Private Sub Rbtn_msec_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rbtn_msec.CheckedChanged
-        My.Settings.Gbx_Time_unit = 0
+        My.Settings.Gbx_Time_unit = _TIME_UNIT.MSEC
     End Sub
 
     ''' <summary>
     ''' Time Unit (sec Radiobutton) has been changed. 
     ''' </summary> 
     Private Sub Rbtn_sec_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rbtn_sec.CheckedChanged
-        My.Settings.Gbx_Time_unit = 1
+        My.Settings.Gbx_Time_unit = _TIME_UNIT.SEC
     End Sub
 
     ''' <summary>

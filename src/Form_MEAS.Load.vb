@@ -7,9 +7,9 @@ Partial Public Class Form_MEAS
 
         ' Each button is checked only when the stored code matches it; a code other than 0, 1 or 3
         ' leaves all three unchecked.
-        Rbtn_Timer.Checked = (My.Settings.Gbx_Trigger_input = 0)
-        Rbtn_Enter_key.Checked = (My.Settings.Gbx_Trigger_input = 1)
-        Sweep_mode.Checked = (My.Settings.Gbx_Trigger_input = 3)
+        Rbtn_Timer.Checked = (My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.TIMER)
+        Rbtn_Enter_key.Checked = (My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.ENTER_KEY)
+        Sweep_mode.Checked = (My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.SWEEP)
         ' The clamp below corrects this value only afterwards, so the stored count must already
         ' lie within the control's Minimum and Maximum, or this assignment throws.
         Nud_Number_meas.Value = My.Settings.Nud_Number_meas
@@ -20,7 +20,7 @@ Partial Public Class Form_MEAS
         ' Excel outputs (codes 0 and 1) allow up to 1,000,000 samples and raise a stored 0 to 1;
         ' any other code caps at 32000 and leaves 0 as it is. For example, a stored 50000 with CSV
         ' output becomes 32000.
-        If (My.Settings.Gbx_Output_setting = 0 Or My.Settings.Gbx_Output_setting = 1) Then
+        If (My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.EXCEL_NEW_SHEET Or My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.EXCEL) Then
             ' The test reads the stored setting, not the control, so it sees the value before any
             ' clamping.
             If (My.Settings.Nud_Number_meas = 0) Then
@@ -34,13 +34,13 @@ Partial Public Class Form_MEAS
             End If
         End If
         Nud_Interval.Value = My.Settings.Nud_Interval
-        Rbtn_msec.Checked = (My.Settings.Gbx_Time_unit = 0)
-        Rbtn_sec.Checked = (My.Settings.Gbx_Time_unit = 1)
+        Rbtn_msec.Checked = (My.Settings.Gbx_Time_unit = _TIME_UNIT.MSEC)
+        Rbtn_sec.Checked = (My.Settings.Gbx_Time_unit = _TIME_UNIT.SEC)
         ' Output codes are 0 for new Excel, 1 for Excel and 2 for CSV, the same codes the
         ' sample-count limit above tests.
-        Rbtn_excelnew.Checked = (My.Settings.Gbx_Output_setting = 0)
-        Rbtn_excel.Checked = (My.Settings.Gbx_Output_setting = 1)
-        Rbtn_csv.Checked = (My.Settings.Gbx_Output_setting = 2)
+        Rbtn_excelnew.Checked = (My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.EXCEL_NEW_SHEET)
+        Rbtn_excel.Checked = (My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.EXCEL)
+        Rbtn_csv.Checked = (My.Settings.Gbx_Output_setting = _OUTPUT_SETTING.CSV)
 
         If (My.Settings.Cbx_Settig) Then
             Variable.flag_SELF_CALIBRATION_Check = True
@@ -63,8 +63,8 @@ Partial Public Class Form_MEAS
         Form_ChartList.Volt_Limit_Load()
         ' Both backups are reset to -1 on every load, so no earlier value carries into this
         ' session.
-        BackupTrigMode = -1
-        BackupSweepMode = -1
+        BackupTrigMode = NO_BACKUP
+        BackupSweepMode = NO_BACKUP
     End Sub
 
 End Class

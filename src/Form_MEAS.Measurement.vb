@@ -190,7 +190,7 @@ Partial Public Class Form_MEAS
                             & My.Resources.SelfCalibration_OFF_Question
                 Dim intMsgSelfCalibration As MsgBoxResult = MsgBox(Description, MsgBoxStyle.YesNo)
                 If intMsgSelfCalibration = MsgBoxResult.Yes Then
-                    SetCALibration(0)
+                    SetCALibration(_OFF)
                 End If
             End If
         End If
@@ -199,8 +199,8 @@ Partial Public Class Form_MEAS
     Private Sub Btn_Start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Start.Click
         ' Sequence mode is switched off when sweep mode is used. Cbx_Sequence's change handler is
         ' attached at this point, so it runs.
-        If Cbx_Sequence.SelectedIndex = 1 And Sweep_mode.Checked = True Then
-            Cbx_Sequence.SelectedIndex = 0
+        If Cbx_Sequence.SelectedIndex = _ON And Sweep_mode.Checked = True Then
+            Cbx_Sequence.SelectedIndex = _OFF
         End If
         SELF_CALIBRATION_Check()
 
@@ -294,11 +294,11 @@ Partial Public Class Form_MEAS
 
                 GetSweep(str)
                 If str = "ON" Then
-                    BackupSweepMode = 1
+                    BackupSweepMode = _ON
                 Else
-                    BackupSweepMode = 0
+                    BackupSweepMode = _OFF
                 End If
-                SetSweep(0)
+                SetSweep(_OFF)
             End If
 
             Str1 = ""
@@ -306,11 +306,11 @@ Partial Public Class Form_MEAS
             ' 1 for the whole run.
             GetTrigger(Str1)
             If Str1 = "INTERNAL" Then
-                BackupTrigMode = 0
+                BackupTrigMode = _TRIG.INT
             Else
-                BackupTrigMode = 1
+                BackupTrigMode = _TRIG.EXT
             End If
-            SetTrigger(1)
+            SetTrigger(_TRIG.EXT)
 
             If Sweep_mode.Checked = True Then
                 ' In sweep mode, the first point of the voltage list is applied before ExecStart.
@@ -319,7 +319,7 @@ Partial Public Class Form_MEAS
             Else
                 ' Outside sweep mode, ExecStart is called here only when the sequence is off or
                 ' the model is 537_4200.
-                If Cbx_Sequence.SelectedIndex = 0 Or Variable.Model = Variable._MODEL.SM7420 Then
+                If Cbx_Sequence.SelectedIndex = _OFF Or Variable.Model = Variable._MODEL.SM7420 Then
                     ExecStart()
                 End If
             End If
@@ -420,14 +420,14 @@ Partial Public Class Form_MEAS
                 Form_Enter.Close()
             End If
             ' This restores the trigger mode that StartMeasure read before forcing trigger mode 1.
-            If BackupTrigMode <> -1 Then
+            If BackupTrigMode <> NO_BACKUP Then
                 SetTrigger(BackupTrigMode)
             End If
 
             ' The instrument sweep setting is restored only when it was saved, which happens only
             ' when Form_Backup.Flag_Sweep is set.
             If Form_Backup.Flag_Sweep = True Then
-                If BackupSweepMode <> -1 Then
+                If BackupSweepMode <> NO_BACKUP Then
                     SetSweep(BackupSweepMode)
                 End If
             End If
@@ -490,7 +490,7 @@ Partial Public Class Form_MEAS
         Dim reading_ver As System.Version = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
         ' The *IDN? reply is split on commas. The code reads fields 1 to 3 as model, serial number
         ' and firmware version, so the reply must have at least four fields.
-        If WriteReadDataAndLog("*idn?", str_data, 5000, True) = True Then
+        If WriteReadDataAndLog("*idn?", str_data, TimeoutDefault, True) = True Then
             data = Split(str_data, ",")
             OutputData.OutputStreamLine("MODEL," & data(1))
             OutputData.OutputStreamLine("Serial NO.," & data(2))
@@ -554,7 +554,7 @@ Partial Public Class Form_MEAS
 
                 str_data = "Average," & Variable.AverageStr(Me.Cbx_Average.SelectedIndex)
                 ' The average count is appended only when index 2 is selected.
-                If Me.Cbx_Average.SelectedIndex = 2 Then
+                If Me.Cbx_Average.SelectedIndex = _AVERAGE.HOLD Then
                     str_data &= "," & Me.Nud_Average_count.Value.ValueToString("G")
                 End If
                 If Variable.Meas_Loop = True Then
@@ -562,7 +562,7 @@ Partial Public Class Form_MEAS
 
                     ' The sequence lines are written only when sequence index 1 is selected, so
                     ' OnOffStr is always indexed with 1 here.
-                    If Me.Cbx_Sequence.SelectedIndex = 1 Then
+                    If Me.Cbx_Sequence.SelectedIndex = _ON Then
                         str_data = "Sequence mode," & Variable.OnOffStr(Me.Cbx_Sequence.SelectedIndex)
                         str_data &= "," & Me.Nud_Sequence_Num.Value.ValueToString("G")
                         OutputData.OutputStreamLine(str_data)

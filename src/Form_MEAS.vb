@@ -92,8 +92,8 @@ Partial Public Class Form_MEAS
     ''' each index maps to.
     ''' </summary>
     Dim mode_name() As String = {"Resistance", "Current", "Surface resistivity", "Volume resistivity", "Liquid volume resistivity"}
-    Dim BackupTrigMode As Integer = -1
-    Dim BackupSweepMode As Integer = -1
+    Dim BackupTrigMode As Integer = NO_BACKUP
+    Dim BackupSweepMode As Integer = NO_BACKUP
     ''' <summary>
     ''' This is kept separate from sw so that loop timing and the other timing can be started and
     ''' reset independently.

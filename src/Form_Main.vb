@@ -145,17 +145,17 @@ Public Class Form_Main
             ret = RS_Open()
             ' The check_if code follows the selected interface (0 RS-232C, 1 GPIB, 2 USB) and is
             ' set whether or not the open succeeded.
-            check_if = 0
+            check_if = _IF.RS232C
 
         ElseIf Rbtn_GPIB.Checked Then
             ' GPIB
             ret = GPIB_Open()
-            check_if = 1
+            check_if = _IF.GPIB
 
         ElseIf Rbtn_USB.Checked Then
             ' USB Serial
             ret = USB_Open()
-            check_if = 2
+            check_if = _IF.USB
         End If
 
         ' Check terminator
@@ -294,11 +294,11 @@ Public Class Form_Main
                     'Check End Of Line
                     Select Case Variable.terminator
 
-                        Case 0
+                        Case _TERM.LF
                             ' Terminator mode 0 ends a reply at LF, 1 at CR+LF, and any other
                             ' value at the first CR or LF.
                             delmt = rcvdata.IndexOf(vbLf)
-                        Case 1
+                        Case _TERM.CRLF
                             delmt = rcvdata.IndexOf(vbCrLf)
                         Case Else
                             delmt = rcvdata.IndexOfAny(delml)
@@ -312,7 +312,7 @@ Public Class Form_Main
                 End If
 
                 'If timeout value is 999999999, the timeout check is disabled.
-                If ((timeout <> 999999999) AndAlso (sw.ElapsedMilliseconds >= timeout)) Then
+                If ((timeout <> TimeoutForever) AndAlso (sw.ElapsedMilliseconds >= timeout)) Then
                     If (ShowTimeoutError = True) Then
                         MsgBox(My.Resources.Timeout)
                     End If

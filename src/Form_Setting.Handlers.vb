@@ -38,7 +38,7 @@ Partial Public Class Form_Setting
     Sub EnableEomModeTime()
         ' Only index 1 enables the time. Any other index, including -1 with nothing selected,
         ' disables it.
-        If Cbx_EomMode.SelectedIndex = 1 Then
+        If Cbx_EomMode.SelectedIndex = _EOM_MODE.PULSE Then
             Nud_EomModeTime.Enabled = True
         Else
             Nud_EomModeTime.Enabled = False
@@ -365,7 +365,7 @@ Partial Public Class Form_Setting
             Tbx_LowerLimit.Enabled = False
 
             ' OFFの時以外は value をチェック
-            If Cbx_UpperLimit.SelectedIndex = 0 Then
+            If Cbx_UpperLimit.SelectedIndex = _OFF Then
                 ' Index 0 is OFF, sent as OnOffStr(0) in place of a value. The text box is ignored
                 ' then.
                 up = OnOffStr(Cbx_UpperLimit.SelectedIndex)
@@ -376,7 +376,7 @@ Partial Public Class Form_Setting
                     flag = False
                 End If
             End If
-            If Cbx_LowerLimit.SelectedIndex = 0 Then
+            If Cbx_LowerLimit.SelectedIndex = _OFF Then
                 lo = OnOffStr(Cbx_LowerLimit.SelectedIndex)
             Else
                 lo = Tbx_LowerLimit.Text ' LowerLimit
@@ -408,13 +408,13 @@ Partial Public Class Form_Setting
         If Form_MEAS.isOpen Then
             Cbx_CompBeepHi.Enabled = False
             Cbx_CompBeepHiTimes.Enabled = False
-            SetCompBeep(0, Cbx_CompBeepHi.SelectedIndex, Cbx_CompBeepHiTimes.SelectedIndex)
+            SetCompBeep(_COMP.JUDGE_HI, Cbx_CompBeepHi.SelectedIndex, Cbx_CompBeepHiTimes.SelectedIndex)
             Cbx_CompBeepHi.Enabled = True
             Cbx_CompBeepHiTimes.Enabled = True
         End If
         ' This runs even with no instrument open, so the dependent controls follow the selection
         ' offline too.
-        EnableCompBeep(0)
+        EnableCompBeep(_COMP.JUDGE_HI)
     End Sub
     Private Sub Cbx_CompBeepHiTimes_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbx_CompBeepHiTimes.SelectedIndexChanged
         ' The count combo hands off to the mode handler, so mode and count always go out together
@@ -428,11 +428,11 @@ Partial Public Class Form_Setting
         If Form_MEAS.isOpen Then
             Cbx_CompBeepIn.Enabled = False
             Cbx_CompBeepInTimes.Enabled = False
-            SetCompBeep(1, Cbx_CompBeepIn.SelectedIndex, Cbx_CompBeepInTimes.SelectedIndex)
+            SetCompBeep(_COMP.JUDGE_IN, Cbx_CompBeepIn.SelectedIndex, Cbx_CompBeepInTimes.SelectedIndex)
             Cbx_CompBeepIn.Enabled = True
             Cbx_CompBeepInTimes.Enabled = True
         End If
-        EnableCompBeep(1)
+        EnableCompBeep(_COMP.JUDGE_IN)
     End Sub
     Private Sub Cbx_CompBeepInTimes_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbx_CompBeepInTimes.SelectedIndexChanged
         ' Same pairing as the Hi beep, sent with result 1.
@@ -445,11 +445,11 @@ Partial Public Class Form_Setting
         If Form_MEAS.isOpen Then
             Cbx_CompBeepLo.Enabled = False
             Cbx_CompBeepLoTimes.Enabled = False
-            SetCompBeep(2, Cbx_CompBeepLo.SelectedIndex, Cbx_CompBeepLoTimes.SelectedIndex)
+            SetCompBeep(_COMP.JUDGE_LO, Cbx_CompBeepLo.SelectedIndex, Cbx_CompBeepLoTimes.SelectedIndex)
             Cbx_CompBeepLo.Enabled = True
             Cbx_CompBeepLoTimes.Enabled = True
         End If
-        EnableCompBeep(2)
+        EnableCompBeep(_COMP.JUDGE_LO)
     End Sub
     Private Sub Cbx_CompBeepLoTimes_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbx_CompBeepLoTimes.SelectedIndexChanged
         ' Same pairing as the Hi beep, sent with result 2.
@@ -602,12 +602,12 @@ Partial Public Class Form_Setting
     Private Sub Btn_ResetNormal_Click(sender As System.Object, e As System.EventArgs) Handles Btn_ResetNormal.Click
         ' 0 and 1 select the two reset kinds. These buttons are not disabled while ExecReset runs.
         If Form_MEAS.isOpen Then
-            ExecReset(0)
+            ExecReset(_RESET.NORMAL)
         End If
     End Sub
     Private Sub Btn_ResetSystem_Click(sender As System.Object, e As System.EventArgs) Handles Btn_ResetSystem.Click
         If Form_MEAS.isOpen Then
-            ExecReset(1)
+            ExecReset(_RESET.SYSTEM)
         End If
     End Sub
     ' ------------------------------------------------------------------------------
@@ -678,19 +678,19 @@ Partial Public Class Form_Setting
     ' ------------------------------------------------------------------------------
     Private Sub Btn_SM9001_Click(sender As System.Object, e As System.EventArgs) Handles Btn_SM9001.Click
         ' The preset index passed here must match the order of the tables in ElecOption.
-        ElecOption(sender, e, 0)
+        ElecOption(sender, e, _ELEC_OPTION.SM9001)
     End Sub
     Private Sub Btn_SME_8301_Click(sender As System.Object, e As System.EventArgs) Handles Btn_SME_8301.Click
-        ElecOption(sender, e, 1)
+        ElecOption(sender, e, _ELEC_OPTION.SME_8301)
     End Sub
     Private Sub Btn_SME_8310_Click(sender As System.Object, e As System.EventArgs) Handles Btn_SME_8310.Click
-        ElecOption(sender, e, 2)
+        ElecOption(sender, e, _ELEC_OPTION.SME_8310)
     End Sub
     Private Sub Btn_SME_8311_Click(sender As System.Object, e As System.EventArgs) Handles Btn_SME_8311.Click
-        ElecOption(sender, e, 3)
+        ElecOption(sender, e, _ELEC_OPTION.SME_8311)
     End Sub
     Private Sub Btn_SME_8320_Click(sender As System.Object, e As System.EventArgs) Handles Btn_SME_8320.Click
-        ElecOption(sender, e, 4)
+        ElecOption(sender, e, _ELEC_OPTION.SME_8320)
     End Sub
     Private Sub ElecOption(ByVal sender As Object, ByVal e As EventArgs, ByVal opt As Integer)
         ' 0:SM9001 1:SME8301 2:SME8310 3:SME8311 4:SME8320
@@ -808,7 +808,7 @@ Partial Public Class Form_Setting
     Private Sub Tab_setting_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Tab_setting.SelectedIndexChanged
         ' Models 0 and 1 never change the channel group here. For other models it is locked on the
         ' MEAS, SYS and I/O tabs.
-        If Not (Model = 0 Or Model = 1) Then
+        If Not (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             ' The match is on the tab's visible text, so renaming or translating those tabs
             ' changes which ones lock the channel group.
             Select Case Tab_setting.SelectedTab.Text

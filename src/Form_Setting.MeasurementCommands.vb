@@ -35,9 +35,9 @@ Partial Public Class Form_Setting
 
         ' These run after the handlers are back and after SyncLimit and SyncCompBeep, so they work
         ' on the selections just read from the instrument.
-        Call EnableCompBeep(0)
-        Call EnableCompBeep(1)
-        Call EnableCompBeep(2)
+        Call EnableCompBeep(_COMP.JUDGE_HI)
+        Call EnableCompBeep(_COMP.JUDGE_IN)
+        Call EnableCompBeep(_COMP.JUDGE_LO)
         Call SetCompUnit()
     End Sub
 
@@ -247,7 +247,7 @@ Partial Public Class Form_Setting
 
     Public Sub EnableExtVolt()
         ' The voltage box is editable only while the third entry of VmodeStr is selected.
-        If (Cbx_Vmode.SelectedIndex = 2) Then
+        If (Cbx_Vmode.SelectedIndex = _VMODE.EXTV) Then
             Nud_ExtVolt.Enabled = True
         Else
             Nud_ExtVolt.Enabled = False
@@ -347,7 +347,7 @@ Partial Public Class Form_Setting
     Public Sub EnableSelfcaltime()
         ' The calibration time box is editable only while the second entry of OnOffStr is
         ' selected.
-        If (Cbx_Selfcal.SelectedIndex = 1) Then
+        If (Cbx_Selfcal.SelectedIndex = _ON) Then
             Nud_Selfcaltime.Enabled = True
         Else
             Nud_Selfcaltime.Enabled = False
@@ -773,7 +773,7 @@ Partial Public Class Form_Setting
         ' selected channel is taken. GetSelectedChannel is 1-based. For example, a reply of
         ' 1,0,1,1 with channel 2 selected gives 0. A channel number beyond the number of fields
         ' throws IndexOutOfRangeException.
-        If (Model = 2 And res) Then
+        If (Model = _MODEL.SM7420 And res) Then
             val = val.Split(","c)(CInt(Form_MEAS.GetSelectedChannel()) - 1)
         End If
         ' A failed query or an exact "0" shows NG. Any other reply shows OK.

@@ -154,24 +154,24 @@ Partial Public Class Form_Setting
 
         '----------------------------------------------
         ' UpperLimit
-        If upperStr = Variable.OnOffStr(0) Then
-            Cbx_UpperLimit.SelectedIndex = 0
+        If upperStr = Variable.OnOffStr(_OFF) Then
+            Cbx_UpperLimit.SelectedIndex = _OFF
             Tbx_UpperLimit.Text = ""
 
         Else
-            Cbx_UpperLimit.SelectedIndex = 1
+            Cbx_UpperLimit.SelectedIndex = _ON
             Tbx_UpperLimit.Text = upperStr
 
         End If
 
         '----------------------------------------------
         ' LowerLimit
-        If lowerStr = Variable.OnOffStr(0) Then
-            Cbx_LowerLimit.SelectedIndex = 0
+        If lowerStr = Variable.OnOffStr(_OFF) Then
+            Cbx_LowerLimit.SelectedIndex = _OFF
             Tbx_LowerLimit.Text = ""
 
         Else
-            Cbx_LowerLimit.SelectedIndex = 1
+            Cbx_LowerLimit.SelectedIndex = _ON
             Tbx_LowerLimit.Text = lowerStr
 
         End If
@@ -271,7 +271,7 @@ Partial Public Class Form_Setting
         Dim compBeepTimesCbx As ComboBox() = {Cbx_CompBeepHiTimes, Cbx_CompBeepInTimes, Cbx_CompBeepLoTimes}
 
         ' Index 0 of the beep combo disables its times box. Any other choice enables it.
-        If compBeepCbx(compmode).SelectedIndex = 0 Then
+        If compBeepCbx(compmode).SelectedIndex = _COMP_BEEP.OFF Then
             compBeepTimesCbx(compmode).Enabled = False
         Else
             compBeepTimesCbx(compmode).Enabled = True
@@ -1019,7 +1019,7 @@ Partial Public Class Form_Setting
             If ret = True Then
                 ' This is done before both screens reload, so they read the meter after this
                 ' change.
-                Me.SetTrigger(0) ' set TRIG as INT
+                Me.SetTrigger(_TRIG.INT)
                 Me.SyncSMset()
                 Form_MEAS.SyncSMset()
 
@@ -1190,7 +1190,7 @@ Partial Public Class Form_Setting
     Public Sub EnableTrigFilterTime()
 
         ' Only index 1 of the filter combo enables the time box.
-        If Cbx_TrigFilter.SelectedIndex = 1 Then
+        If Cbx_TrigFilter.SelectedIndex = _ON Then
             Nud_TrigFilterTime.Enabled = True
         Else
             Nud_TrigFilterTime.Enabled = False

@@ -9,7 +9,7 @@ Partial Public Class Form_Setting
         ' The first tab is selected on every load.
         Me.Tab_setting.SelectedIndex = 0
 
-        If Model = 2 Then
+        If Model = _MODEL.SM7420 Then
             Me.Label60.Text = "C, CHK GO"
         Else
             ' The gap between "CHK" and "V" is a full-width space character, not an ordinary
@@ -54,7 +54,7 @@ Partial Public Class Form_Setting
 
         ' Only Model 0 and 1 enable the SME-only controls, and only Model 2 enables the SM-only
         ' ones. Any other Model value leaves both groups disabled.
-        Dim SMEonly As Boolean = Model = 0 Or Model = 1
+        Dim SMEonly As Boolean = Model = _MODEL.SM7110 Or Model = _MODEL.SM7120
         Me.Cbx_Vmode.Enabled = SMEonly
         Me.Nud_ExtVolt.Enabled = SMEonly
         Me.Cbx_Interlock.Enabled = SMEonly
@@ -65,7 +65,7 @@ Partial Public Class Form_Setting
         Me.Cbx_DoubleAct.Enabled = SMEonly
         Me.Cbx_AutoRangeTimeout.Enabled = SMEonly
 
-        Dim SMonly As Boolean = Model = 2
+        Dim SMonly As Boolean = Model = _MODEL.SM7420
         Me.Cbx_Signal.Enabled = SMonly
         Me.Gbx_Channel.Enabled = SMonly
         Me.Cbx_Daoutput.Enabled = SMonly
@@ -84,7 +84,7 @@ Partial Public Class Form_Setting
     Public Sub SyncSMset()
 
         ''For SM channel
-        If Model = 2 Then
+        If Model = _MODEL.SM7420 Then
             SyncSMsetChannel()
         End If
 
@@ -117,7 +117,7 @@ Partial Public Class Form_Setting
 
         ' This block runs for every Model except 2, including values that EnableButton treats as
         ' neither SME nor SM.
-        If Model <> 2 Then
+        If Model <> _MODEL.SM7420 Then
 
             RemoveHandler Cbx_Vmode.SelectedIndexChanged, AddressOf Cbx_Vmode_SelectedIndexChanged
             RemoveHandler Nud_ExtVolt.ValueChanged, AddressOf Nud_ExtVolt_ValueChanged
@@ -181,7 +181,7 @@ Partial Public Class Form_Setting
         AddHandler Cbx_PowerFreq.SelectedIndexChanged, AddressOf Cbx_PowerFreq_SelectedIndexChanged
 
         ''For SM
-        If Model = 2 Then
+        If Model = _MODEL.SM7420 Then
             RemoveHandler Cbx_Daoutput.SelectedIndexChanged, AddressOf Cbx_Daoutput_SelectedIndexChanged
             Call SyncDaoutput()
             AddHandler Cbx_Daoutput.SelectedIndexChanged, AddressOf Cbx_Daoutput_SelectedIndexChanged
@@ -235,7 +235,7 @@ Partial Public Class Form_Setting
     ''' </summary>
     Private Sub SyncSMsetCcheck()
 
-        If Model = 2 Then
+        If Model = _MODEL.SM7420 Then
             RemoveHandler Cbx_Signal.SelectedIndexChanged, AddressOf Cbx_Signal_SelectedIndexChanged
             Call SyncSignal()
             AddHandler Cbx_Signal.SelectedIndexChanged, AddressOf Cbx_Signal_SelectedIndexChanged

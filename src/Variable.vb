@@ -57,7 +57,7 @@ Module Variable
     ''' <summary>
     ''' Starts as _MODEL.OHTER.
     ''' </summary>
-    Public Model As Integer = 3
+    Public Model As Integer = _MODEL.OHTER
     Public flag_voltup As Boolean = True
     Public flag_Reversoff As Boolean = False
     Public flag_error As Boolean = False
