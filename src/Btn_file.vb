@@ -101,13 +101,13 @@ Public Class Btn_file
 
             'Sweep選択されているのに、Basic, Sequenceが選択されていない場合.
             'Basic, Sequenceが選択されているのに、Sweepが選択されていない場合.
-            Dim flag_bsl As Boolean = Me.Cbx_Basic.Checked And Me.Cbx_Sequence.Checked And Me.Cbx_Sweep.Checked
-            ' flag_bsl means Basic, Sequence and Sweep are all checked, and flag_bsh means none of
+            Dim flag_all As Boolean = Me.Cbx_Basic.Checked And Me.Cbx_Sequence.Checked And Me.Cbx_Sweep.Checked
+            ' flag_all means Basic, Sequence and Sweep are all checked, and flag_none means none of
             ' them is. Any mix asks for a second confirmation when the sweep option exists. Cancel
             ' leaves before anything is sent.
-            Dim flag_bsh As Boolean = Not Me.Cbx_Basic.Checked And Not Me.Cbx_Sequence.Checked And Not Me.Cbx_Sweep.Checked
+            Dim flag_none As Boolean = Not Me.Cbx_Basic.Checked And Not Me.Cbx_Sequence.Checked And Not Me.Cbx_Sweep.Checked
             'Sweep, Basic, Sequenceに差異がある場合は確認する
-            If Not (flag_bsl Or flag_bsh) AndAlso Form_Backup.Flag_Sweep Then
+            If Not (flag_all Or flag_none) AndAlso Form_Backup.Flag_Sweep Then
                 If MessageBox.Show(My.Resources.InfoRestoreCheck2 & vbCrLf & My.Resources.InfoRestoreBasic & vbCrLf & My.Resources.InfoRestoreSeq & vbCrLf & My.Resources.InfoRestoreSweep, My.Resources.StrCheck, MessageBoxButtons.OKCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) <> System.Windows.Forms.DialogResult.OK Then
                     Exit Sub
                 End If
@@ -190,7 +190,7 @@ Public Class Btn_file
             If Me.Cbx_Panel.Checked Then
                 Call Form_Backup.GetValues(m_Measset)
                 Call Form_Backup.GetValues(m_Basicset)
-                ' Only models 0 and 1 have Sequence and Sweep groups to snapshot.
+                ' Only SM7110 and SM7120 have Sequence and Sweep groups to snapshot.
                 If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
                     Call Form_Backup.GetValues(m_Sequenceset)
                     If Form_Backup.Flag_Sweep = True Then
@@ -248,7 +248,7 @@ Public Class Btn_file
                 ElseIf flag AndAlso line.IndexOf(":") = 0 Then
                     If line.IndexOf(":SPEED") = 0 Then
                         If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
-                            ' The :RANGE command is written before the :SPEED line itself. Model 2
+                            ' The :RANGE command is written before the :SPEED line itself. SM7420
                             ' takes the two-argument form.
                             Call Form_MEAS.WriteDataAndLog(":RANGE 20nA")
                         ElseIf Variable.Model = Variable._MODEL.SM7420 Then

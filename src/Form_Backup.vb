@@ -13,7 +13,7 @@ Public Class Form_Backup
     Dim m_Elecset As New Dictionary(Of String, String)
     Dim m_MeassetPanel As New Dictionary(Of String, String)
     Dim m_Sysset As New Dictionary(Of String, String)
-    Dim m_Iosset As New Dictionary(Of String, String)
+    Dim m_Ioset As New Dictionary(Of String, String)
     Dim m_Sweep As New Dictionary(Of String, String)
 
     ''' <summary>
@@ -42,7 +42,7 @@ Public Class Form_Backup
         Call InitElecset(m_Elecset)
         Call InitSysset(m_Sysset)
         Call InitIdn(m_Idn)
-        Call InitIoset(m_Iosset)
+        Call InitIoset(m_Ioset)
         Call InitSweep(m_Sweep)
 
         'PANEL用に作成
@@ -133,7 +133,7 @@ Public Class Form_Backup
         m_Elecset.Clear()
         m_MeassetPanel.Clear()
         m_Sysset.Clear()
-        m_Iosset.Clear()
+        m_Ioset.Clear()
         m_Sweep.Clear()
 
         Form_MEAS.WriteDataAndLog(":HEAD OFF")
@@ -194,7 +194,7 @@ Public Class Form_Backup
     End Sub
 
     ''' <summary>
-    ''' AX_10B and AX_10C get one key without a channel. AX_10M gets four keys, e.g. ":VOLT? 1" to
+    ''' SM7110 and SM7120 get one key without a channel. SM7420 gets four keys, e.g. ":VOLT? 1" to
     ''' ":VOLT? 4". Any other model adds nothing.
     ''' </summary>
     Private Sub ALL_ch(ByRef val As String, ByRef dic As Dictionary(Of String, String))
@@ -403,7 +403,7 @@ Public Class Form_Backup
     ''' groups are saved.
     ''' </summary>
     Private Sub Backup(ByVal filename As String)
-        Dim NoPanel As Boolean = False
+        Dim panelLoaded As Boolean = False
         Dim ret_val As String = ""
 
         Dim progress As Integer = 0
@@ -467,9 +467,9 @@ Public Class Form_Backup
                     fp.Write(":PANEL:SAVE " & i.ToString & vbCrLf)
                     Form_MEAS.WriteReadDataAndLog(":PAN:NAME? " & i.ToString & vbCrLf, ret_val, TimeoutDefault, True)
                     fp.Write(ret_val & vbCrLf)
-                    ' NoPanel becomes True when at least one panel was loaded, which is the case
+                    ' panelLoaded becomes True when at least one panel was loaded, which is the case
                     ' where the live settings must be restored.
-                    NoPanel = True
+                    panelLoaded = True
                 End If
             Next
         End If
@@ -477,7 +477,7 @@ Public Class Form_Backup
 
         ' This rewrites the settings captured before the panel scan. Basic goes last because the
         ' sweep restore changes the measurement mode.
-        If (NoPanel = True) Then
+        If (panelLoaded = True) Then
             'MEAS系
             Call SetValues(m_Measset)
             Call ProgressUpdate(progress)   '10
@@ -567,7 +567,7 @@ Public Class Form_Backup
 
         If (Cbx_Sequence.Checked = True) Then
             fp.Write("#[Sequence]----------------------------------------" & vbCrLf)
-            ' m_Sequenceset is filled only for AX_10B and AX_10C. For AX_10M this box is unchecked
+            ' m_Sequenceset is filled only for SM7110 and SM7120. For SM7420 this box is unchecked
             ' and disabled.
             Call WriteValues(m_Sequenceset, fp)
         End If
@@ -604,8 +604,8 @@ Public Class Form_Backup
         '#[I/O]
         If (Cbx_Io.Checked = True) Then
             fp.Write("#[I/O]----------------------------------------" & vbCrLf)
-            Call GetValues(m_Iosset)
-            Call WriteValues(m_Iosset, fp)
+            Call GetValues(m_Ioset)
+            Call WriteValues(m_Ioset, fp)
         End If
 
         Call ProgressEndUpdate()

@@ -40,8 +40,8 @@ Public Class Form_Chart
 
         '掃引測定でOutputVoltageReturnが選択されている場合、Forwardは描画''
         If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
-            ' For models 0 and 1, the forward series is forced on unless a sweep uses reverse
-            ' setting 0. In that case, and for model 2, the saved enable state is kept.
+            ' For SM7110 and SM7120, the forward series is forced on unless a sweep uses reverse
+            ' setting 0. In that case, and for SM7420, the saved enable state is kept.
             If Form_MEAS.Sweep_mode.Checked Then
                 If Form_MEAS.Cbx_Sweep_ReversAct.SelectedIndex <> 0 Then
                     Form_ChartSet.Cbx_Y1_Enable.Checked = True
@@ -69,7 +69,7 @@ Public Class Form_Chart
     ''' Index into mode_name. An unrecognised Variable.Mode leaves the previous value in place.
     ''' </summary>
     Public mode_number As Integer = 0
-    Private Sub setingGraph()
+    Private Sub SettingGraph()
         If Variable.Mode = "R" Then
             mode_number = _MODE.R
         ElseIf Variable.Mode = "A" Then
@@ -475,7 +475,7 @@ Public Class Form_Chart
     End Sub
 
     ''' <summary>
-    ''' Called only in sweep mode or for model 2. Single-channel interval mode does not use series
+    ''' Called only in sweep mode or for SM7420. Single-channel interval mode does not use series
     ''' 2.
     ''' </summary>
     Sub chart_AxisY2()
@@ -612,7 +612,7 @@ Public Class Form_Chart
             ' The measurement mode is read once data exists, so mode_number and the Y-axis title
             ' follow the mode of the run even when the first redraw comes after several samples.
             If drawingPoint >= 0 Then
-                setingGraph()
+                SettingGraph()
             End If
 
             Dim dataSet As DataSet = SetData()

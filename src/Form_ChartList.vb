@@ -70,8 +70,8 @@ Public Class Form_ChartList
         Dim st2 As Double
         Dim step_st As Double
         Dim volt1 As String
-        Dim max As Double
-        Dim min As Double
+        Dim log_start As Double
+        Dim log_stop As Double
 
         'Linear
         If (RBtn_LINEAR.Checked = True) Then
@@ -94,18 +94,18 @@ Public Class Form_ChartList
             ' Points are spaced evenly in log space, which gives a geometric series. For example,
             ' 1 to 1000 with a count of 4 gives 1, 10, 100 and 1000. The 0.1 minimum on both
             ' controls keeps the Log argument positive.
-            max = Math.Log(Nud_Sweep_StartVolt1.Value)
-            min = Math.Log(Nud_Sweep_StopVolt.Value)
+            log_start = Math.Log(Nud_Sweep_StartVolt1.Value)
+            log_stop = Math.Log(Nud_Sweep_StopVolt.Value)
             If Nud_Sweep_StartVolt1.Value > Nud_Sweep_StopVolt.Value Then
-                step_st = (max - min) / (Nud_Sweep_NUM1.Value - 1)
+                step_st = (log_start - log_stop) / (Nud_Sweep_NUM1.Value - 1)
                 For j As Decimal = 0 To Nud_Sweep_NUM1.Value - 1
-                    volt1 = (Math.Exp(max - step_st * j)).ToString("0.0")
+                    volt1 = (Math.Exp(log_start - step_st * j)).ToString("0.0")
                     DataGridViewPlus1.Rows.Add(CStr((j + 1).ToString("0000")), volt1)
                 Next
             Else
-                step_st = (min - max) / (Nud_Sweep_NUM1.Value - 1)
+                step_st = (log_stop - log_start) / (Nud_Sweep_NUM1.Value - 1)
                 For i As Decimal = 0 To Nud_Sweep_NUM1.Value - 1
-                    volt1 = (Math.Exp(max + step_st * i)).ToString("0.0")
+                    volt1 = (Math.Exp(log_start + step_st * i)).ToString("0.0")
                     DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), volt1)
                 Next
             End If
@@ -205,11 +205,11 @@ Public Class Form_ChartList
     End Sub
 
     Private Sub Btn_Load_Click(sender As System.Object, e As System.EventArgs) Handles Btn_Load.Click
-        Selsct_Faile()
+        SelectFile()
         ' flag_select is set only when the dialog returns OK. It is reset after loading, so a
         ' later cancelled dialog does not reload the old file.
         If flag_select = True Then
-            Laod()
+            LoadList()
             flag_select = False
         End If
     End Sub
@@ -233,7 +233,7 @@ Public Class Form_ChartList
 
 
     Public Sub SaveList(ByVal filename As String)
-        ' Writes one value per line with CRLF, in the same shift_jis encoding that Laod reads.
+        ' Writes one value per line with CRLF, in the same shift_jis encoding that LoadList reads.
         ' Cells holding Nothing are skipped.
         Dim sw As StreamWriter = New StreamWriter(filename, False, System.Text.Encoding.GetEncoding("shift_jis"))
         Dim num = DataGridViewPlus1.RowCount
@@ -248,9 +248,9 @@ Public Class Form_ChartList
         sw.Close()
     End Sub
 
-    Public Sub Laod()
+    Public Sub LoadList()
         Dim stream As StreamReader
-        Dim msg() As String
+        Dim lines() As String
         Dim i = 0
         Try
             stream = New StreamReader(select_file, System.Text.Encoding.GetEncoding("shift_jis"))
@@ -258,11 +258,11 @@ Public Class Form_ChartList
             ' The text is split on CR only, and each piece is trimmed of the LF that follows the CR.
             ' Pieces that are not numeric, such as the empty piece after the final line break, are
             ' skipped, and numbering counts only the accepted lines.
-            msg = stream.ReadToEnd().Split(ControlChars.Cr)
+            lines = stream.ReadToEnd().Split(ControlChars.Cr)
             DataGridViewPlus1.Rows.Clear()
-            For j As Integer = 0 To msg.Count - 1
-                If IsNumeric(msg(j)) Then
-                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), msg(j).Trim())
+            For j As Integer = 0 To lines.Count - 1
+                If IsNumeric(lines(j)) Then
+                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), lines(j).Trim())
                     i += 1
                 End If
             Next
@@ -332,7 +332,7 @@ Public Class Form_ChartList
 
     Public select_file As String
     Public flag_select As Boolean = False
-    Private Sub Selsct_Faile()
+    Private Sub SelectFile()
         OpenFileDialog1.Filter = "テキスト ファイル|*.txt;*.log"
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
@@ -406,7 +406,7 @@ Public Class Form_ChartList
     'Add
     Private Sub Btn_Add_Click(sender As System.Object, e As System.EventArgs) Handles Btn_Add.Click
         Dim s(DataGridViewPlus1.Rows.Count - 1) As String
-        Dim indexarray As Integer = 0
+        Dim selected_count As Integer = 0
         Dim total_row As Integer
         Dim j As Integer
 
@@ -425,11 +425,11 @@ Public Class Form_ChartList
 
         For total_row = 0 To s.Count - 1
             If s(total_row) = "O" Then
-                indexarray += 1
+                selected_count += 1
             End If
         Next
         ' With nothing selected, a blank row is appended at the end.
-        If indexarray = 0 Then
+        If selected_count = 0 Then
             Dim str3 As Integer = DataGridViewPlus1.Rows.Count
             Dim str4 As String = str3.ToString("D4")
             DataGridViewPlus1.Rows.Add(str4, "")

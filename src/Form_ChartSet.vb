@@ -17,11 +17,11 @@ Public Class Form_ChartSet
     Private Sub Form_ChartSet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.SM
 
-        ' MFCMU models get no changes here; their group boxes are set by Line_Setting. For E5270
+        ' OHTER gets no changes here; its group boxes are set by Line_Setting. For SM7420
         ' in timer or Enter-key mode, the titles are also left to Line_Setting.
         If Variable.Model <> _MODEL.OHTER Then
             If Form_MEAS.Rbtn_Timer.Checked = True Then
-                ' Outside E5270, timer mode allows only the Y1 trace to be edited; Y2 to Y4 are
+                ' Outside SM7420, timer mode allows only the Y1 trace to be edited; Y2 to Y4 are
                 ' disabled.
                 If Variable.Model <> _MODEL.SM7420 Then
                     Gbx_Y2Line.Enabled = False
@@ -83,9 +83,9 @@ Public Class Form_ChartSet
     'Common Variable: 
     '------------------------------------------------------------------------------------------------------
     Public Sub Line_Setting()
-        ' Only E5270 and MFCMU are handled; other models keep what Load set. Neither branch hides
+        ' Only SM7420 and OHTER are handled; other models keep what Load set. Neither branch hides
         ' or disables a group.
-        If Variable.Model = _MODEL.SM7420 Then    '5270Bなら４CH.
+        If Variable.Model = _MODEL.SM7420 Then    'SM7420なら4CH.
             Gbx_Y1Line.Text = My.Resources.Y1name_4CH & My.Resources.LineSetting
             Gbx_Y2Line.Text = My.Resources.Y2name_4CH & My.Resources.LineSetting
             Gbx_Y3Line.Text = My.Resources.Y3name_4CH & My.Resources.LineSetting
@@ -93,8 +93,8 @@ Public Class Form_ChartSet
             Gbx_Y3Line.Visible = True
             Gbx_Y4Line.Visible = True
             Gbx_Y2Line.Enabled = True
-        ElseIf Variable.Model = _MODEL.OHTER Then    'MFCMUありなら2CH.
-            ' For MFCMU the titles are not touched; Y3 and Y4 are shown and Y2 is enabled.
+        ElseIf Variable.Model = _MODEL.OHTER Then    'OHTERの場合.
+            ' For OHTER the titles are not touched; Y3 and Y4 are shown and Y2 is enabled.
             Gbx_Y3Line.Visible = True
             Gbx_Y4Line.Visible = True
             Gbx_Y2Line.Enabled = True
@@ -218,13 +218,13 @@ Public Class Form_ChartSet
 
     End Sub
     '---------------------------------------------------------------------
-    'Function    : Cbx_X_MAXMIN_SelectedIndex
+    'Function    : Cbx_X_MAXMIN_SelectedIndexChanged
     'Description : X-axis MAX/MIN Change
     'Argument   IN: None
     'Argument  OUT: None
     'Return Value : None
     '---------------------------------------------------------------------
-    Private Sub Cbx_X_MAXMIN_SelectedIndex(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_X_MAXMIN.SelectedIndexChanged
+    Private Sub Cbx_X_MAXMIN_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_X_MAXMIN.SelectedIndexChanged
         If Cbx_X_MAXMIN.SelectedIndex = 1 Then 'Interlock.
             Text_X_MAX.Enabled = True
             Text_X_MIN.Enabled = True
@@ -234,13 +234,13 @@ Public Class Form_ChartSet
         End If
     End Sub
     '---------------------------------------------------------------------
-    'Function    : Cbx_Y_MAXMIN_SelectedIndex
+    'Function    : Cbx_Y_MAXMIN_SelectedIndexChanged
     'Description : Y-axis MAX/MIN Change
     'Argument   IN: None
     'Argument  OUT: None
     'Return Value : None
     '---------------------------------------------------------------------
-    Private Sub Cbx_Y_MAXMIN_SelectedIndex(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Y_MAXMIN.SelectedIndexChanged
+    Private Sub Cbx_Y_MAXMIN_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Y_MAXMIN.SelectedIndexChanged
         If Cbx_Y_MAXMIN.SelectedIndex = 1 Then 'Interlock.
             Text_Y_MAX.Enabled = True
             Text_Y_MIN.Enabled = True
@@ -269,7 +269,7 @@ Public Class Form_ChartSet
         dialog = ColorDialog.ShowDialog()
         'OK Button pushed, set new color.
         If dialog = Windows.Forms.DialogResult.OK Then
-            ' For Y1 the sweep name wins whenever sweep mode is on. Otherwise E5270 takes the 4CH
+            ' For Y1 the sweep name wins whenever sweep mode is on. Otherwise SM7420 takes the 4CH
             ' name and every other model the interval name.
             If Form_MEAS.Sweep_mode.Checked = True Then
                 ' The colour goes to the chart at once, before OK, and is not undone if OK later
@@ -302,7 +302,7 @@ Public Class Form_ChartSet
         dialog = ColorDialog.ShowDialog()
         'OK Button pushed, set new color.
         If dialog = Windows.Forms.DialogResult.OK Then
-            ' Y2 to Y4 pick by model only. E5270 uses the 4CH interval names, and every other
+            ' Y2 to Y4 pick by model only. SM7420 uses the 4CH interval names, and every other
             ' model uses the sweep names, whatever the measurement mode.
             If Variable.Model = _MODEL.SM7420 Then
                 Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y2)).Color = ColorDialog.Color
@@ -440,7 +440,7 @@ Public Class Form_ChartSet
                     Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Sweep(GlobalConst.Y1)).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
             End Select
         Else
-            ' Outside sweep mode, Y1 uses the 4CH name only on E5270.
+            ' Outside sweep mode, Y1 uses the 4CH name only on SM7420.
             If Variable.Model = _MODEL.SM7420 Then
                 Select Case Cbx_Y1_LineType.SelectedIndex
                     Case 0
@@ -502,7 +502,7 @@ Public Class Form_ChartSet
             End Select
         Else
             ' Outside sweep mode, Y2 always uses the 4CH interval name, whatever the model, unlike
-            ' Y1, which also checks for E5270.
+            ' Y1, which also checks for SM7420.
             Select Case Cbx_Y2_LineType.SelectedIndex
                 Case 0
                     Form_Chart.Chart1.Series.Item(Form_Chart.columnName_Interval_4CH(GlobalConst.Y2)).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.NotSet
@@ -622,7 +622,7 @@ Public Class Form_ChartSet
             ' When the change would break the line rule, the box is forced back on. Setting
             ' Checked to True raises this handler once more. Setting Checked to a value it already
             ' holds raises no further event, so the chain stops.
-            If Line_Enable() = True Then
+            If Line_Rule_Broken() = True Then
                 Cbx_Y1_Enable.Checked = True
             End If
         End If
@@ -638,7 +638,7 @@ Public Class Form_ChartSet
     '---------------------------------------------------------------------
     Private Sub Cbx_Y2_Enable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Y2_Enable.CheckedChanged
         If Me.CanFocus = True Then
-            If Line_Enable() = True Then
+            If Line_Rule_Broken() = True Then
                 Cbx_Y2_Enable.Checked = True
             End If
         End If
@@ -654,7 +654,7 @@ Public Class Form_ChartSet
     '---------------------------------------------------------------------
     Private Sub Cbx_Y3_Enable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Y3_Enable.CheckedChanged
         If Me.CanFocus = True Then
-            If Line_Enable() = True Then
+            If Line_Rule_Broken() = True Then
                 Cbx_Y3_Enable.Checked = True
             End If
         End If
@@ -670,29 +670,29 @@ Public Class Form_ChartSet
     '---------------------------------------------------------------------
     Private Sub Cbx_Y4_Enable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Y4_Enable.CheckedChanged
         If Me.CanFocus = True Then
-            If Line_Enable() = True Then
+            If Line_Rule_Broken() = True Then
                 Cbx_Y4_Enable.Checked = True
             End If
         End If
     End Sub
     '---------------------------------------------------------------------
-    'Function       : Line_Enable
-    'Description    : Line Enable is all disable and pluse is measurement.
+    'Function       : Line_Rule_Broken
+    'Description    : Refuses a visibility change that leaves no trace drawn.
     'Argument   IN  : None
     'Argument  OUT  : None
-    'Return Value   : None
+    'Return Value   : True when the change is refused
     'Member variable: 
-    'Note           : No line is not measuring.
+    'Note           : The caller puts the checkbox back.
     '---------------------------------------------------------------------
-    Private Function Line_Enable() As Boolean
+    Private Function Line_Rule_Broken() As Boolean
         ' Default is that the change is allowed.
-        Line_Enable = False
-        ' True when all four boxes are off, or when Y1 is off on an E5250 or B1500 in timer or
+        Line_Rule_Broken = False
+        ' True when all four boxes are off, or when Y1 is off on an SM7110 or SM7120 in timer or
         ' Enter-key mode. The rule is tested on both checking and unchecking.
         If ((Cbx_Y1_Enable.Checked = False) And (Cbx_Y2_Enable.Checked = False) And (Cbx_Y3_Enable.Checked = False) And (Cbx_Y4_Enable.Checked = False)) _
             Or ((Cbx_Y1_Enable.Checked = False) And ((Variable.Model = _MODEL.SM7110) Or (Variable.Model = _MODEL.SM7120)) _
             And ((Form_MEAS.Rbtn_Timer.Checked = True) Or (Form_MEAS.Rbtn_Enter_key.Checked = True))) Then
-            Line_Enable = True
+            Line_Rule_Broken = True
             ' The message is shown here, so the callers only restore the checkbox.
             MsgBox(My.Resources.Err_Line, MsgBoxStyle.OkOnly)
         End If

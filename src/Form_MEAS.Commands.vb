@@ -15,14 +15,14 @@ Partial Public Class Form_MEAS
         Dim Data3 As String = "" 'Save Data For Info
         Dim PlotData(4) As String
         Dim DeviceVer As Double = 0
-        Dim VerNumErr As Boolean = False
+        Dim VerParsed As Boolean = False
         Dim is3000series As Boolean = False
 
 
         ' Characters 1 to 4 of the version field are parsed, so "V1.10" gives 1.10. When the flag
         ' comes back False the version is taken as 0, which selects the older-firmware path below.
-        DeviceVer = StringToDouble(VersionMain.Substring(1, 4), VerNumErr)
-        If VerNumErr = False Then
+        DeviceVer = StringToDouble(VersionMain.Substring(1, 4), VerParsed)
+        If VerParsed = False Then
             DeviceVer = 0
         End If
 
@@ -88,7 +88,7 @@ Partial Public Class Form_MEAS
 
             'Model判別
             If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
-                'SM712の場合
+                'SM7110, SM7120の場合
                 Judgment(DataCache(5), Contactcheck)
                 Judgment(DataCache(6), Vcheck)
 
@@ -180,7 +180,7 @@ Partial Public Class Form_MEAS
                 End If
 
             Else
-                'SM7000,SM7080の場合
+                'SM7420の場合
                 For i As Integer = 0 To 3
                     ' The four-channel reply has 6 fields per channel, with the value at 6*i.
                     ' Channel 3 (i = 2) is field 12, and 24 fields are needed.
@@ -201,7 +201,7 @@ Partial Public Class Form_MEAS
                     Judgment(DataCache(i * 6 + 4), cache(i))
                 Next
 
-                'SM7000系の場合
+                'SM7420の場合
                 Data3 = Data3 & DataCache(0) & "," & DataCache(1) & "," & DataCache(4) & "," & DataCache(5) & "," & DataCache(6) & "," & DataCache(7) & "," & _
                     DataCache(10) & "," & DataCache(11) & "," & DataCache(12) & "," & DataCache(13) & "," & DataCache(16) & "," & DataCache(17) & "," & DataCache(18) & "," & DataCache(19) & "," & _
                     DataCache(22) & "," & DataCache(23) & "," & DataCache(20) & "," & DataCache(21)
@@ -276,7 +276,7 @@ Partial Public Class Form_MEAS
 
         ' This must come last. It re-enables the timer, sweep and sequence groups that BtnDisable
         ' turned off, but only those the model and trigger type allow.
-        Mode_BtnEnableDisable()
+        Model_BtnEnableDisable()
 
     End Sub
 
@@ -302,7 +302,7 @@ Partial Public Class Form_MEAS
     End Sub
 
     'Model別ボタンEnable/Disable制御
-    Private Sub Mode_BtnEnableDisable()
+    Private Sub Model_BtnEnableDisable()
         If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
             '機種別、押せないボタンをDisable
 
@@ -330,7 +330,7 @@ Partial Public Class Form_MEAS
             Gbx_Channel.Enabled = True
             Sweep_mode.Enabled = False
 
-            ' SM7080 cannot sweep, so a checked sweep option is moved to timer trigger before the
+            ' SM7420 cannot sweep, so a checked sweep option is moved to timer trigger before the
             ' groups are set.
             If Sweep_mode.Checked Then
                 Rbtn_Timer.Checked = True
@@ -723,7 +723,7 @@ Partial Public Class Form_MEAS
         Return Result
     End Function
 
-    Function GetMeassure_Only(ByRef val As String) As Boolean
+    Function GetMeasure_Only(ByRef val As String) As Boolean
         Dim command(0) As String
         command(0) = ":MEAS?"
         Return GetParameter(command, val)
@@ -793,11 +793,11 @@ Partial Public Class Form_MEAS
             Form_ChartSet.Line_Setting()
         End If
 
-        Mode_BtnEnableDisable()
+        Model_BtnEnableDisable()
 
     End Sub
 
-    Public Sub NotConectMode()
+    Public Sub NotConnectMode()
         '未接続状態の場合
         Gbx_Start_and_Stop_of_measurement.Enabled = False
         SendArbitraryCommandToolStripMenuItem.Enabled = False
@@ -810,7 +810,7 @@ Partial Public Class Form_MEAS
         If Model = _MODEL.SM7420 Then
             Dim tmpsendcmd(cmd.Length) As String
             tmpsendcmd(0) = cmd(0)
-            ' On SM7080 a channel argument is inserted after the command name. For example,
+            ' On SM7420 a channel argument is inserted after the command name. For example,
             ' {":VOLT","500"} becomes {":VOLT", channel, "500"}. Queries always use the selected
             ' channels; settings use ValueCStr(0) when sync-all is checked.
             If (cmd(0).IndexOf("?") >= 0) Then
@@ -839,7 +839,7 @@ Partial Public Class Form_MEAS
     Public Sub Convert4chQuery(ByRef val As String)
         '余分なデータを除く
         If Model = _MODEL.SM7420 Then
-            ' Drops the first two characters of an SM7080 reply. A shorter reply, as from a failed
+            ' Drops the first two characters of an SM7420 reply. A shorter reply, as from a failed
             ' query, is left as it is.
             If val.Length >= 2 Then val = val.Substring(2)
         End If

@@ -219,12 +219,12 @@ Partial Public Class Form_MEAS
         SyncSequenceNumber = GetSequenceNumber(val)
         Nud_Sequence_Num.Value = val.StringToDecimal
     End Function
-    Public Function SetSequenceTime(ByVal no As Decimal, ByVal disc1 As Decimal, ByVal charg As Decimal, ByVal meas As Decimal, ByVal disc2 As Decimal) As Boolean
+    Public Function SetSequenceTime(ByVal no As Decimal, ByVal disc1 As Decimal, ByVal charge As Decimal, ByVal meas As Decimal, ByVal disc2 As Decimal) As Boolean
         Dim cmd(5) As String
         cmd(0) = ":SEQ:TIME"
         cmd(1) = no.ValueToString
         cmd(2) = disc1.ValueToString
-        cmd(3) = charg.ValueToString
+        cmd(3) = charge.ValueToString
         cmd(4) = meas.ValueToString
         cmd(5) = disc2.ValueToString
         SetSequenceTime = SetParameter(cmd)
@@ -370,7 +370,7 @@ Partial Public Class Form_MEAS
     Private Sub Rbtn_Timer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rbtn_Timer.CheckedChanged
         My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.TIMER
         Form_ChartSet.Cbx_Y1_Enable.Checked = True
-        Mode_BtnEnableDisable()
+        Model_BtnEnableDisable()
 
     End Sub
 
@@ -380,7 +380,7 @@ Partial Public Class Form_MEAS
     Private Sub Rbtn_Enter_key_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rbtn_Enter_key.CheckedChanged
         My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.ENTER_KEY
         Form_ChartSet.Cbx_Y1_Enable.Checked = True
-        Mode_BtnEnableDisable()
+        Model_BtnEnableDisable()
     End Sub
 
     ''' <summary>
@@ -390,7 +390,7 @@ Partial Public Class Form_MEAS
         My.Settings.Gbx_Trigger_input = _TRIGGER_INPUT.SWEEP
         Form_ChartSet.Btn_Y2_color.Enabled = True
         Cbx_Sequence.SelectedIndex = _OFF
-        Mode_BtnEnableDisable()
+        Model_BtnEnableDisable()
     End Sub
 
     ''' <summary>
@@ -412,9 +412,9 @@ Partial Public Class Form_MEAS
     End Sub
 
     ''' <summary>
-    ''' SweepMode Start time. 
+    ''' SweepMode Step time. 
     ''' </summary>
-    Private Sub Nud_Sweep_StartTime_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Nud_Sweep_StepTime.ValueChanged
+    Private Sub Nud_Sweep_StepTime_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Nud_Sweep_StepTime.ValueChanged
         If Me.CanFocus Then
             My.Settings.Nud_Sweep_StartTime = Nud_Sweep_StepTime.Value
         End If
@@ -438,7 +438,7 @@ Partial Public Class Form_MEAS
             My.Settings.Nud_Sweep_HoldDelay = Nud_Sweep_HoldDelay.Value
         End If
     End Sub
-    Private Sub Cbx_Sweep_ReversAct_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Sweep_ReversAct.SelectedIndexChanged
+    Private Sub Cbx_Sweep_ReversAct_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbx_Sweep_ReversAct.SelectedIndexChanged
         If Me.CanFocus Then
             My.Settings.Cbx_Sweep_ReversAct = Cbx_Sweep_ReversAct.SelectedIndex
             If Cbx_Sweep_ReversAct.SelectedIndex = 0 Then
@@ -517,7 +517,7 @@ Partial Public Class Form_MEAS
         End If
         If Nud_Number_meas.Value <> 0 And MeasCount >= Nud_Number_meas.Value Then
 
-            End_Volt_Cheng = True
+            End_Volt_Change = True
         Else
             If flag_voltup = True Then
                 Variable.flag_Reversoff = True
@@ -640,7 +640,7 @@ Partial Public Class Form_MEAS
             End While
             'Data get (MeasCount == NumberOfMeasurement.Value)→exit Function Sweep Data Get+Added NoValue
             Sampling()
-            If End_Volt_Cheng = True Then
+            If End_Volt_Change = True Then
                 StopMeasure()
                 Exit Sub
             End If

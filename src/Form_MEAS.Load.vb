@@ -53,7 +53,7 @@ Partial Public Class Form_MEAS
         If (Variable.flag_Connection) Then
             Init_SM()
         Else
-            NotConectMode()
+            NotConnectMode()
             CheckModel()
         End If
         ' The chart lists are loaded on both the connected and offline paths.

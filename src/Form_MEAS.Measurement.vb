@@ -9,7 +9,7 @@ Partial Public Class Form_MEAS
         Me.Lbl_meascounts.Text = "0"
         Me.Pgb_meas.Value = 0
         ' The previous cursor is kept so it can be restored once syncing finishes.
-        Dim old_cursol = Me.Cursor
+        Dim old_cursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
 
         CheckCommandErr()
@@ -30,15 +30,15 @@ Partial Public Class Form_MEAS
             Form_Backup.VersionCheck()
 
         Else
-            NotConectMode()
+            NotConnectMode()
             Dim Description As String = My.Resources.ConnectModel
             MsgBox(Description, MsgBoxStyle.OkOnly)
         End If
-        Me.Cursor = old_cursol
+        Me.Cursor = old_cursor
     End Sub
 
     ''' <summary>
-    ''' For the 537 model, the channel controls are synced before the voltage and range controls.
+    ''' For SM7420, the channel controls are synced before the voltage and range controls.
     ''' </summary>
     Public Sub SyncSMset()
         If Variable.Model = Variable._MODEL.SM7420 Then
@@ -71,7 +71,7 @@ Partial Public Class Form_MEAS
 
         EnableAverageCount()
 
-        ' The 537 model disables the discharge setting and skips the sequence sync. Only the other
+        ' The SM7420 disables the discharge setting and skips the sequence sync. Only the other
         ' models read those settings.
         If Variable.Model = Variable._MODEL.SM7420 Then
             Me.Cbx_Disc.Enabled = False
@@ -143,7 +143,7 @@ Partial Public Class Form_MEAS
         Me.Close()
     End Sub
 
-    Private Sub Btn_Rist_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_List.Click
+    Private Sub Btn_List_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_List.Click
         Form_ChartList.Show()
         Form_ChartList.Visible = True
     End Sub
@@ -170,7 +170,7 @@ Partial Public Class Form_MEAS
         Tbx_Receive_data.Text = ""
     End Sub
 
-    Private Sub Form_LCR_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub Form_MEAS_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' The chart form is hidden rather than closed. The list form is closed. A run still going
         ' is stopped.
         Form_Chart.Visible = False
@@ -256,8 +256,8 @@ Partial Public Class Form_MEAS
         ' If no output format is selected or the stream fails to open, the run is stopped
         ' immediately. Because flag_meascheck is still False, this shows the abort message.
         If Me.flag_fileopen = True Then
-            Dim Thread_MeasLoop As New System.Threading.Thread(AddressOf Output_thread)
-            Thread_MeasLoop.Start()
+            Dim Thread_Output As New System.Threading.Thread(AddressOf Output_thread)
+            Thread_Output.Start()
 
             ' After an Excel output is opened, focus is returned to this form.
             If Me.Rbtn_excelnew.Checked() Or Me.Rbtn_excel.Checked() Then
@@ -318,7 +318,7 @@ Partial Public Class Form_MEAS
                 ExecStart()
             Else
                 ' Outside sweep mode, ExecStart is called here only when the sequence is off or
-                ' the model is 537_4200.
+                ' the model is SM7420.
                 If Cbx_Sequence.SelectedIndex = _OFF Or Variable.Model = Variable._MODEL.SM7420 Then
                     ExecStart()
                 End If
@@ -328,7 +328,7 @@ Partial Public Class Form_MEAS
 
             GetMode(Variable.Mode)
 
-            ' Contact check and V check are read for the 238 and 428 models. The 537 model reads
+            ' Contact check and V check are read for SM7110 and SM7120. The SM7420 reads
             ' only the 4-channel contact check, so Vcheck is not updated for it.
             If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
                 GetContactcheckState(Me.Contactcheck)
@@ -414,7 +414,7 @@ Partial Public Class Form_MEAS
             Variable.flag_Start = False
             Me.flag_Limit_NG = False
             Variable.flag_Limit_Over = False
-            Me.End_Volt_Cheng = False
+            Me.End_Volt_Change = False
             Me.flag_ChartClear = False
             If Me.Rbtn_Enter_key.Checked Then
                 Form_Enter.Close()
@@ -487,7 +487,7 @@ Partial Public Class Form_MEAS
     Private Sub OutputModel()
         Dim str_data As String = ""
         Dim data() As String
-        Dim reading_ver As System.Version = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
+        Dim app_ver As System.Version = System.Reflection.Assembly.GetExecutingAssembly().GetName().Version
         ' The *IDN? reply is split on commas. The code reads fields 1 to 3 as model, serial number
         ' and firmware version, so the reply must have at least four fields.
         If WriteReadDataAndLog("*idn?", str_data, TimeoutDefault, True) = True Then
@@ -496,7 +496,7 @@ Partial Public Class Form_MEAS
             OutputData.OutputStreamLine("Serial NO.," & data(2))
             OutputData.OutputStreamLine("Ver," & data(3))
             OutputData.OutputStreamLine("")
-            OutputData.OutputStreamLine("Application Ver," & "V" & reading_ver.ToString)
+            OutputData.OutputStreamLine("Application Ver," & "V" & app_ver.ToString)
         End If
     End Sub
 
@@ -619,7 +619,7 @@ Partial Public Class Form_MEAS
                         str_data = "Repeat Count," & Me.Nud_Number_meas.Value.ValueToString("G")
                         OutputData.OutputStreamLine(str_data)
 
-                        str_data = "Reverse Act," & Variable.ReverceActStr(Me.Cbx_Sweep_ReversAct.SelectedIndex)
+                        str_data = "Reverse Act," & Variable.ReverseActStr(Me.Cbx_Sweep_ReversAct.SelectedIndex)
                         OutputData.OutputStreamLine(str_data)
                     End If
                 End If

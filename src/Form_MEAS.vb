@@ -99,7 +99,7 @@ Partial Public Class Form_MEAS
     ''' reset independently.
     ''' </summary>
     Dim Timer_Loop As New System.Diagnostics.Stopwatch
-    Dim End_Volt_Cheng As Boolean = False
+    Dim End_Volt_Change As Boolean = False
     Dim flag_ChartClear As Boolean = False
     Dim Timer_Interval As Integer = 0
     ''' <summary>

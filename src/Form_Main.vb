@@ -347,7 +347,7 @@ Public Class Form_Main
         tmpport = Cbx_RS_port.Text
         tmpspeed = StringToInteger(Cbx_RS_speed.Text, tmpthread)
 
-        RS_Open = SerialPor_Open(tmpport, tmpspeed)
+        RS_Open = SerialPort_Open(tmpport, tmpspeed)
 
     End Function
 
@@ -419,7 +419,7 @@ Public Class Form_Main
             tmpport = Cbx_USB_port.Text.Substring(startpt + 1, Endpt - startpt - 1)
             ' USB serial always opens at 9600; the speed box is not used here.
             tmpspeed = 9600
-            USB_Open = SerialPor_Open(tmpport, tmpspeed)
+            USB_Open = SerialPort_Open(tmpport, tmpspeed)
         End If
 
     End Function

@@ -806,7 +806,7 @@ Partial Public Class Form_Setting
     End Sub
 
     Private Sub Tab_setting_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Tab_setting.SelectedIndexChanged
-        ' Models 0 and 1 never change the channel group here. For other models it is locked on the
+        ' SM7110 and SM7120 never change the channel group here. For other models it is locked on the
         ' MEAS, SYS and I/O tabs.
         If Not (Model = _MODEL.SM7110 Or Model = _MODEL.SM7120) Then
             ' The match is on the tab's visible text, so renaming or translating those tabs

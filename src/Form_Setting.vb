@@ -13,7 +13,7 @@ Partial Public Class Form_Setting
             Me.Label60.Text = "C, CHK GO"
         Else
             ' The gap between "CHK" and "V" is a full-width space character, not an ordinary
-            ' space. Model 2 shows the shorter text.
+            ' space. SM7420 shows the shorter text.
             Me.Label60.Text = "C, CHK　V, CHK GO"
         End If
 
@@ -21,7 +21,7 @@ Partial Public Class Form_Setting
         If flag_Connection Then
 
             Form_MEAS.isOpen = True
-            Call EnableButton()
+            Call EnableModelControls()
 
             If Form_Backup.Flag_GOLogic Then
                 Me.Cbx_CV_CHK_GO.Enabled = True
@@ -29,7 +29,7 @@ Partial Public Class Form_Setting
                 Me.Cbx_CV_CHK_GO.Enabled = False
             End If
 
-            ' This runs after EnableButton, which also sets Cbx_AutoRangeTimeout.Enabled, so the
+            ' This runs after EnableModelControls, which also sets Cbx_AutoRangeTimeout.Enabled, so the
             ' Flag_RangeAutoTimeout check decides the final state. If the two steps are swapped,
             ' the flag is overridden by the model check.
             If Form_Backup.Flag_RangeAutoTimeout Then
@@ -49,26 +49,26 @@ Partial Public Class Form_Setting
     End Sub
 #End Region
 
-#Region "----- EnableButton -----"
-    Private Sub EnableButton()
+#Region "----- EnableModelControls -----"
+    Private Sub EnableModelControls()
 
-        ' Only Model 0 and 1 enable the SME-only controls, and only Model 2 enables the SM-only
-        ' ones. Any other Model value leaves both groups disabled.
-        Dim SMEonly As Boolean = Model = _MODEL.SM7110 Or Model = _MODEL.SM7120
-        Me.Cbx_Vmode.Enabled = SMEonly
-        Me.Nud_ExtVolt.Enabled = SMEonly
-        Me.Cbx_Interlock.Enabled = SMEonly
-        Me.Cbx_Charge.Enabled = SMEonly
-        Me.Cbx_ChargeLimit.Enabled = SMEonly
-        Me.Cbx_VmoniCheck.Enabled = SMEonly
-        Me.Nud_VmoniVal.Enabled = SMEonly
-        Me.Cbx_DoubleAct.Enabled = SMEonly
-        Me.Cbx_AutoRangeTimeout.Enabled = SMEonly
+        ' Only SM7110 and SM7120 enable the first group below, and only SM7420 enables the second
+        ' one. Any other Model value leaves both groups disabled.
+        Dim SM7110or7120 As Boolean = Model = _MODEL.SM7110 Or Model = _MODEL.SM7120
+        Me.Cbx_Vmode.Enabled = SM7110or7120
+        Me.Nud_ExtVolt.Enabled = SM7110or7120
+        Me.Cbx_Interlock.Enabled = SM7110or7120
+        Me.Cbx_Charge.Enabled = SM7110or7120
+        Me.Cbx_ChargeLimit.Enabled = SM7110or7120
+        Me.Cbx_VmoniCheck.Enabled = SM7110or7120
+        Me.Nud_VmoniVal.Enabled = SM7110or7120
+        Me.Cbx_DoubleAct.Enabled = SM7110or7120
+        Me.Cbx_AutoRangeTimeout.Enabled = SM7110or7120
 
-        Dim SMonly As Boolean = Model = _MODEL.SM7420
-        Me.Cbx_Signal.Enabled = SMonly
-        Me.Gbx_Channel.Enabled = SMonly
-        Me.Cbx_Daoutput.Enabled = SMonly
+        Dim SM7420only As Boolean = Model = _MODEL.SM7420
+        Me.Cbx_Signal.Enabled = SM7420only
+        Me.Gbx_Channel.Enabled = SM7420only
+        Me.Cbx_Daoutput.Enabled = SM7420only
 
     End Sub
 #End Region
@@ -115,8 +115,8 @@ Partial Public Class Form_Setting
         ''Enable selfcal time
         Call EnableSelfcaltime()
 
-        ' This block runs for every Model except 2, including values that EnableButton treats as
-        ' neither SME nor SM.
+        ' This block runs for every Model except SM7420, including values that EnableModelControls puts
+        ' in neither group.
         If Model <> _MODEL.SM7420 Then
 
             RemoveHandler Cbx_Vmode.SelectedIndexChanged, AddressOf Cbx_Vmode_SelectedIndexChanged
@@ -230,7 +230,7 @@ Partial Public Class Form_Setting
     End Sub
 
     ''' <summary>
-    ''' Contact-check group. The Signal setting exists only on Model 2, so it is synced separately
+    ''' Contact-check group. The Signal setting exists only on SM7420, so it is synced separately
     ''' before the shared contact settings.
     ''' </summary>
     Private Sub SyncSMsetCcheck()

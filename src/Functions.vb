@@ -39,16 +39,16 @@ Public Class Functions
                           Or String.Compare(DirectCast(dev.GetPropertyValue("Service"), String), "BrilavelUsbCdc", True) = 0 _
                           Or String.Compare(DirectCast(dev.GetPropertyValue("Service"), String), "BRILAVEL_USBCDC", True) = 0) Then
 
-                    Dim mam As System.Text.RegularExpressions.Match = _
+                    Dim com_match As System.Text.RegularExpressions.Match = _
                     rexComPortFromCaption.Match(DirectCast(dev.GetPropertyValue("Caption"), String))
 
                     ' A port already added by the first pass is skipped, because Add would throw
                     ' on the duplicate key.
-                    If mam.Success AndAlso Not SerialPortsDictionary.ContainsKey(mam.Value) Then
+                    If com_match.Success AndAlso Not SerialPortsDictionary.ContainsKey(com_match.Value) Then
 
                         ' Here the key is the COM name and the value is the PnP DeviceID, unlike
                         ' the first pass.
-                        SerialPortsDictionary.Add(mam.Value, _
+                        SerialPortsDictionary.Add(com_match.Value, _
                                                       DirectCast(dev.GetPropertyValue("DeviceID"), String))
 
                     End If

@@ -30,11 +30,11 @@ Module OutputData
         Dim fname As String = ""
         ' The format string contains no colons, because colons are not allowed in Windows file
         ' names.
-        Dim ini_file As String = DateTime.Now.ValueToString("yyyy-MM-dd_HH-mm-ss")
+        Dim default_name As String = DateTime.Now.ValueToString("yyyy-MM-dd_HH-mm-ss")
         sfd = New SaveFileDialog
         sfd.Filter = "CSV (*.csv)|*.csv|Text (*.txt)|*.txt"
         sfd.Title = My.Resources.Saveas
-        sfd.FileName = ini_file 'save this file name
+        sfd.FileName = default_name 'save this file name
         ' If the dialog is cancelled, the function returns False and fp stays unset.
         If sfd.ShowDialog = DialogResult.OK Then
             fname = sfd.FileName
@@ -47,24 +47,24 @@ Module OutputData
     End Function
 
     ''' <summary>
-    ''' Attaches to a running Excel, or starts a new one when none is found. new_file is False in
+    ''' Attaches to a running Excel, or starts a new one when none is found. excel_running is False in
     ''' the second case.
     ''' </summary>
     Public Function OpenExcel() As Boolean
         Dim flag As Boolean = False
-        Dim new_file As Boolean = True
+        Dim excel_running As Boolean = True
 
         Try
             ' GetObject with no path returns the running instance. It throws when no instance is
             ' running, and that case is caught here.
             app = GetObject(, "Excel.Application")
         Catch ex As Exception
-            new_file = False
+            excel_running = False
         End Try
 
 
         Try
-            If new_file = False Then
+            If excel_running = False Then
                 app = CreateObject("Excel.Application")
                 app.Visible = True
                 books = app.Workbooks
@@ -157,10 +157,10 @@ Module OutputData
     ''' Writes one comma-separated field per cell, from col to the right, on row + row_offset. Every
     ''' field beyond max_column lands in the last column, so only the last of those fields remains.
     ''' </summary>
-    Public Function OutputExcel(ByVal outpudata As String) As Boolean
+    Public Function OutputExcel(ByVal outputdata As String) As Boolean
         Dim flag As Boolean = False
         Try
-            Dim data() As String = outpudata.Split(","c)
+            Dim data() As String = outputdata.Split(","c)
 
             Dim i, j As Integer
 

@@ -1,37 +1,37 @@
 Imports System.IO.Ports
 
 Module SerialPort
-    Public d As System.IO.Ports.SerialPort
+    Public serial_port As System.IO.Ports.SerialPort
 
 
     ''' <summary>
     ''' Port settings that fail to apply return False without a message. Errors while opening are
     ''' shown to the user.
     ''' </summary>
-    Public Function SerialPor_Open(ByRef port As String, ByVal speed As Integer) As Boolean
+    Public Function SerialPort_Open(ByRef port As String, ByVal speed As Integer) As Boolean
         Dim returnval As Boolean = False
 
-        d = New System.IO.Ports.SerialPort
+        serial_port = New System.IO.Ports.SerialPort
 
         Try
-            d.PortName = port
-            d.BaudRate = speed
-            d.RtsEnable = True
+            serial_port.PortName = port
+            serial_port.BaudRate = speed
+            serial_port.RtsEnable = True
             ' A write that is blocked for more than 1000 ms throws, and SerialPort_SendData
             ' reports that as False.
-            d.WriteTimeout = 1000
+            serial_port.WriteTimeout = 1000
             ' ReadBufferSize can only be set before Open, which is why it is set here.
-            d.ReadBufferSize = 65536
+            serial_port.ReadBufferSize = 65536
 
         Catch ex As Exception
             Return False
         End Try
 
         Try
-            d.Open()
+            serial_port.Open()
             ' Drops any stale bytes so that the first read starts clean.
-            d.DiscardOutBuffer()
-            d.DiscardInBuffer()
+            serial_port.DiscardOutBuffer()
+            serial_port.DiscardInBuffer()
             returnval = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -44,7 +44,7 @@ Module SerialPort
     Public Function SerialPort_Close() As Boolean
         Dim returnval As Boolean = False
         Try
-            d.Close()
+            serial_port.Close()
             returnval = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -58,7 +58,7 @@ Module SerialPort
         Dim returnval As Boolean = False
 
         Try
-            d.Write(snddata)
+            serial_port.Write(snddata)
             returnval = True
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -77,8 +77,8 @@ Module SerialPort
             ' Returns immediately with whatever has been buffered, which may be empty or only part
             ' of a reply. Mono's ReadExisting waits for data when nothing is buffered, so it is
             ' called only when something is.
-            If d.BytesToRead > 0 Then
-                rcvdata = d.ReadExisting()
+            If serial_port.BytesToRead > 0 Then
+                rcvdata = serial_port.ReadExisting()
             End If
             returnval = True
 
@@ -102,7 +102,7 @@ Module SerialPort
 
         Try
             Do
-                mReadLen = d.Read(RecvData, mIndex, mRecvLen)
+                mReadLen = serial_port.Read(RecvData, mIndex, mRecvLen)
                 mIndex = mIndex + mReadLen
                 mRecvLen = mRecvLen - mReadLen
             Loop While mIndex <> RecvLength

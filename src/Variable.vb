@@ -253,7 +253,7 @@ Module Variable
     ''' Indexed by _TERM. ANY (2) also maps to "CRLF".
     ''' </summary>
     Public TerminatorStr() As String = {"LF", "CRLF", "CRLF"}
-    Public ReverceActStr() As String = {"ON", "OFF", "OnLMT", "OnLMTMulti"}
+    Public ReverseActStr() As String = {"ON", "OFF", "OnLMT", "OnLMTMulti"}
 
     Public Enum _EXT_IO_PIN
         ERR

@@ -12,7 +12,7 @@ Public Class BackupTests
 
     ' Connects over RS-232C and opens the measurement window, which reads the model and version.
     Private Shared Sub Connect(ByVal inst As InstrumentPort)
-        Assert.True(SerialPor_Open(inst.PortName, 9600))
+        Assert.True(SerialPort_Open(inst.PortName, 9600))
         Forms.Form_Main.Rbtn_RS.Checked = True
         Variable.flag_Connection = True
         Forms.Form_MEAS.Show()

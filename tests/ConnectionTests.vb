@@ -310,7 +310,7 @@ Public Class ConnectionTests
     Private Shared Sub Online(ByVal port As String, ByVal body As Action)
         Forms.Form_Main.Rbtn_RS.Checked = True
         Variable.flag_Connection = True
-        Assert.True(SerialPor_Open(port, 9600))
+        Assert.True(SerialPort_Open(port, 9600))
         Try
             body()
         Finally

@@ -33,7 +33,7 @@ Public Class MainTests
     <Fact>
     Public Sub SendAndReceiveData_EndsAtEachTerminatorModeAndTimesOut()
         Using inst As New InstrumentPort()
-            Assert.True(SerialPor_Open(inst.PortName, 9600))
+            Assert.True(SerialPort_Open(inst.PortName, 9600))
             Try
                 Forms.Form_Main.Rbtn_RS.Checked = True
                 Dim reply As String = ""

@@ -139,7 +139,7 @@ Public Class MeasurementTests
             Using New Dialogs(csv)
                 Forms.Form_Main.Rbtn_RS.Checked = True
                 Variable.flag_Connection = True
-                Assert.True(SerialPor_Open(inst.PortName, 9600))
+                Assert.True(SerialPort_Open(inst.PortName, 9600))
                 Try
                     Forms.Form_MEAS.Show()
                     Forms.Form_MEAS.Rbtn_csv.Checked = True

@@ -90,7 +90,7 @@ Public Class OptionTests
     <Fact>
     Public Sub J7_SelfCalibrationCheckDecidesWhetherStartAsks_NoKeepsItOn_YesTurnsItOff()
         Using inst As New InstrumentPort(), boxes As New MessageBoxes(DialogResult.No), main As New Form_Main()
-            Assert.True(SerialPor_Open(inst.PortName, 9600))
+            Assert.True(SerialPort_Open(inst.PortName, 9600))
             Try
                 main.Show()
                 Forms.Form_Main.Rbtn_RS.Checked = True

@@ -11,7 +11,7 @@ Public Class SettingTests
 
     ' The serial link to the stand-in, as Form_Main's Connect leaves it.
     Private Shared Sub Connect(ByVal inst As InstrumentPort, ByVal model As Variable._MODEL)
-        Assert.True(SerialPor_Open(inst.PortName, 9600))
+        Assert.True(SerialPort_Open(inst.PortName, 9600))
         Forms.Form_Main.Rbtn_RS.Checked = True
         Variable.flag_Connection = True
         Variable.Model = model
@@ -113,7 +113,7 @@ Public Class SettingTests
                         f.Cbx_Freq.SelectedIndex = 1
                         Assert.Contains(SMSampleApplication.My.Resources.CommandError, boxes.Texts)
                         Assert.Equal(1, f.Cbx_Freq.SelectedIndex)
-                        Assert.True(SerialPor_Open(inst.PortName, 9600))
+                        Assert.True(SerialPort_Open(inst.PortName, 9600))
                     End Sub)
             Finally
                 Forms.Form_MEAS.Close()

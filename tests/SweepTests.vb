@@ -249,7 +249,7 @@ Public Class SweepTests
     ''' Opens the measurement window on the stand-in over RS-232C, as Form_Main's Connect does.
     ''' </summary>
     Private Function Open(ByVal inst As InstrumentPort) As Form_MEAS
-        Assert.True(SerialPor_Open(inst.PortName, 9600))
+        Assert.True(SerialPort_Open(inst.PortName, 9600))
         Forms.Form_Main.Rbtn_RS.Checked = True
         Variable.flag_Connection = True
         Assert.True(Forms.Form_MEAS.CheckTerminator())

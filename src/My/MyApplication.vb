@@ -6,13 +6,13 @@ Namespace My
             ' Read before the culture is replaced below, so this keeps the system's original
             ' culture.
             Global.SMSampleApplication.Variable.defaultlang = System.Threading.Thread.CurrentThread.CurrentCulture.ToString()
-            Dim k As String
+            Dim culture_name As String
             If My.Settings.Language = "AUTO" Then
-                k = Global.SMSampleApplication.Variable.defaultlang
+                culture_name = Global.SMSampleApplication.Variable.defaultlang
             Else
-                k = My.Settings.Language
+                culture_name = My.Settings.Language
             End If
-            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(k)
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(culture_name)
             ' Resource strings follow CurrentUICulture, so this makes them use the chosen
             ' language.
             System.Threading.Thread.CurrentThread.CurrentUICulture = System.Threading.Thread.CurrentThread.CurrentCulture
