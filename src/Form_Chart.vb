@@ -233,8 +233,6 @@ Public Class Form_Chart
 
         Dim newDataSet As New DataSet
         Dim newDatatable As New DataTable
-        Dim stw As New Stopwatch
-        stw.Restart()
 
         '掃引がTrue,intervalがFalseの場合'
         If Form_MEAS.Sweep_mode.Checked Then

@@ -81,13 +81,13 @@ Public Class Form_ChartList
                 st1 = (Nud_Sweep_StartVolt1.Value - Nud_Sweep_StopVolt.Value) / (Nud_Sweep_NUM1.Value - 1)
                 For j As Decimal = 0 To Nud_Sweep_NUM1.Value - 1
                     volt1 = (CDbl(Nud_Sweep_StartVolt1.Value) - (st1 * CDbl(j))).ToString("0.0")
-                    DataGridViewPlus1.Rows.Add(CStr((j + 1).ToString("0000")), volt1)
+                    DataGridViewPlus1.Rows.Add((j + 1).ToString("0000"), volt1)
                 Next
             Else
                 st2 = (Nud_Sweep_StopVolt.Value - Nud_Sweep_StartVolt1.Value) / (Nud_Sweep_NUM1.Value - 1)
                 For i As Decimal = 0 To Nud_Sweep_NUM1.Value - 1
                     volt1 = (CDbl(Nud_Sweep_StartVolt1.Value) + (st2 * CDbl(i))).ToString("0.0")
-                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), volt1)
+                    DataGridViewPlus1.Rows.Add((i + 1).ToString("0000"), volt1)
                 Next
             End If
         Else
@@ -100,13 +100,13 @@ Public Class Form_ChartList
                 step_st = (log_start - log_stop) / (Nud_Sweep_NUM1.Value - 1)
                 For j As Decimal = 0 To Nud_Sweep_NUM1.Value - 1
                     volt1 = (Math.Exp(log_start - step_st * j)).ToString("0.0")
-                    DataGridViewPlus1.Rows.Add(CStr((j + 1).ToString("0000")), volt1)
+                    DataGridViewPlus1.Rows.Add((j + 1).ToString("0000"), volt1)
                 Next
             Else
                 step_st = (log_stop - log_start) / (Nud_Sweep_NUM1.Value - 1)
                 For i As Decimal = 0 To Nud_Sweep_NUM1.Value - 1
                     volt1 = (Math.Exp(log_start + step_st * i)).ToString("0.0")
-                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), volt1)
+                    DataGridViewPlus1.Rows.Add((i + 1).ToString("0000"), volt1)
                 Next
             End If
         End If
@@ -128,7 +128,7 @@ Public Class Form_ChartList
         End If
         For i = 0 To CInt(Nud_Sweep_NUM2.Value) - 1
             volt1 = (Nud_Sweep_StartVolt2.Value + Nud_Sweep_StepVolt.Value * i).ToString("0.0")
-            DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), volt1)
+            DataGridViewPlus1.Rows.Add((i + 1).ToString("0000"), volt1)
         Next i
     End Sub
 
@@ -262,7 +262,7 @@ Public Class Form_ChartList
             DataGridViewPlus1.Rows.Clear()
             For j As Integer = 0 To lines.Count - 1
                 If IsNumeric(lines(j)) Then
-                    DataGridViewPlus1.Rows.Add(CStr((i + 1).ToString("0000")), lines(j).Trim())
+                    DataGridViewPlus1.Rows.Add((i + 1).ToString("0000"), lines(j).Trim())
                     i += 1
                 End If
             Next
@@ -336,7 +336,7 @@ Public Class Form_ChartList
         OpenFileDialog1.Filter = "テキスト ファイル|*.txt;*.log"
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            select_file = CStr(OpenFileDialog1.FileName)
+            select_file = OpenFileDialog1.FileName
             flag_select = True
         End If
 
@@ -430,9 +430,7 @@ Public Class Form_ChartList
         Next
         ' With nothing selected, a blank row is appended at the end.
         If selected_count = 0 Then
-            Dim str3 As Integer = DataGridViewPlus1.Rows.Count
-            Dim str4 As String = str3.ToString("D4")
-            DataGridViewPlus1.Rows.Add(str4, "")
+            DataGridViewPlus1.Rows.Add(DataGridViewPlus1.Rows.Count.ToString("D4"), "")
         End If
 
         ' Each selected row gets a blank inserted above it, the last first, so that no insertion
@@ -441,9 +439,7 @@ Public Class Form_ChartList
         ' stays in order.
         For total_row = s.Count - 1 To 0 Step -1
             If s(total_row) = "O" Then
-                Dim str5 As Integer = DataGridViewPlus1.Rows.Count
-                Dim str6 As String = str5.ToString("D4")
-                DataGridViewPlus1.Rows.Add(str6, "")
+                DataGridViewPlus1.Rows.Add(DataGridViewPlus1.Rows.Count.ToString("D4"), "")
 
                 For j = total_row To DataGridViewPlus1.Rows.Count - 2
                     Dim str1 As String = DataGridViewPlus1.Rows(DataGridViewPlus1.Rows.Count + total_row - j - 1).Cells(1).Value

@@ -240,8 +240,7 @@ Partial Public Class Form_MEAS
     Private Sub OutputHeader()
         ' These columns must stay in the same order as the Data3 rows built in TrgMeas. Models
         ' other than those listed get only date, time, temperature and humidity.
-        Dim OutData As String = ""
-        OutData = "DATE,TIME"
+        Dim OutData As String = "DATE,TIME"
 
         If Model = _MODEL.SM7110 Or Model = _MODEL.SM7120 Then
             OutData = OutData & ",Voltage[V],V moni[V],Measurement value[" & ModeStr_unit(Cbx_mode.SelectedIndex) & "],Comparator,Contact Check,V Check"
@@ -403,24 +402,20 @@ Partial Public Class Form_MEAS
 
     Public Function WriteDataAndLog(ByVal SendData As String) As Boolean
         Dim isSuccess As Boolean
-        Dim TransactionData As String
 
         isSuccess = InterfaceLib.WriteData(SendData)
-        TransactionData = SendData
 
         ' The command is logged even when the write failed.
-        OutputTransmitLog(TransactionData)
+        OutputTransmitLog(SendData)
         Return isSuccess
     End Function
 
     Public Function WriteReadDataAndLog(ByVal SendData As String, ByRef RecvData As String, ByVal Timeout As Long, Optional ByVal ShowTimeoutError As Boolean = True) As Boolean
         Dim isSuccess As Boolean
-        Dim TransactionData As String
 
         isSuccess = InterfaceLib.WriteReadData(SendData, RecvData, Timeout, ShowTimeoutError)
-        TransactionData = SendData
 
-        OutputTransmitLog(TransactionData)
+        OutputTransmitLog(SendData)
         OutputReceiveLog(RecvData)
 
         Return isSuccess

@@ -19,20 +19,17 @@ Partial Public Class Form_MEAS
             SetHeader(Variable._OFF)
 
             If Variable.Model = Variable._MODEL.SM7110 Or Variable.Model = Variable._MODEL.SM7120 Then
-                Dim Description As String = My.Resources.MessageSyncSetting
-                MsgBox(Description, MsgBoxStyle.OkOnly)
+                MsgBox(My.Resources.MessageSyncSetting, MsgBoxStyle.OkOnly)
                 SyncSMset()
             ElseIf Variable.Model = Variable._MODEL.SM7420 Then
-                Dim Description As String = My.Resources.MessageSyncSetting
-                MsgBox(Description, MsgBoxStyle.OkOnly)
+                MsgBox(My.Resources.MessageSyncSetting, MsgBoxStyle.OkOnly)
                 SyncSMset()
             End If
             Form_Backup.VersionCheck()
 
         Else
             NotConnectMode()
-            Dim Description As String = My.Resources.ConnectModel
-            MsgBox(Description, MsgBoxStyle.OkOnly)
+            MsgBox(My.Resources.ConnectModel, MsgBoxStyle.OkOnly)
         End If
         Me.Cursor = old_cursor
     End Sub
@@ -188,8 +185,7 @@ Partial Public Class Form_MEAS
                 Dim Description As String = My.Resources.SelfCalibration_ON & vbCrLf _
                             & My.Resources.SelfCalibration_affected & vbCrLf _
                             & My.Resources.SelfCalibration_OFF_Question
-                Dim intMsgSelfCalibration As MsgBoxResult = MsgBox(Description, MsgBoxStyle.YesNo)
-                If intMsgSelfCalibration = MsgBoxResult.Yes Then
+                If MsgBox(Description, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     SetCALibration(_OFF)
                 End If
             End If
@@ -217,8 +213,7 @@ Partial Public Class Form_MEAS
                 Form_Chart.Show()
                 StartMeasure()
             Else
-                Dim Description As String = My.Resources.ErrList
-                MsgBox(Description, MsgBoxStyle.MsgBoxSetForeground)
+                MsgBox(My.Resources.ErrList, MsgBoxStyle.MsgBoxSetForeground)
             End If
         Else
             Variable.flag_Start = True
@@ -314,7 +309,7 @@ Partial Public Class Form_MEAS
 
             If Sweep_mode.Checked = True Then
                 ' In sweep mode, the first point of the voltage list is applied before ExecStart.
-                Nud_Volt.Value = Form_ChartList.Point(0).StringToDecimal(False)
+                Nud_Volt.Value = Form_ChartList.Point(0).StringToDecimal()
                 ExecStart()
             Else
                 ' Outside sweep mode, ExecStart is called here only when the sequence is off or
@@ -392,17 +387,14 @@ Partial Public Class Form_MEAS
             Me.Pgb_meas.Value = 0
             Me.Pgb_meas.Maximum = 1
             If Me.flag_Limit_NG = True Then
-                Dim Description As String = My.Resources.Limit_Over
-                MsgBox(Description, MsgBoxStyle.MsgBoxSetForeground)
+                MsgBox(My.Resources.Limit_Over, MsgBoxStyle.MsgBoxSetForeground)
             End If
             ' The end message appears only if at least one reading succeeded and no error was
             ' flagged. Otherwise the abort message appears.
             If Me.flag_meascheck = True And Variable.flag_error = False Then
-                Dim Description As String = My.Resources.EndMeas
-                MsgBox(Description, MsgBoxStyle.MsgBoxSetForeground)
+                MsgBox(My.Resources.EndMeas, MsgBoxStyle.MsgBoxSetForeground)
             ElseIf Me.flag_meascheck = False Or Variable.flag_error = True Then
-                Dim Description As String = My.Resources.AbortMeas
-                MsgBox(Description, MsgBoxStyle.MsgBoxSetForeground)
+                MsgBox(My.Resources.AbortMeas, MsgBoxStyle.MsgBoxSetForeground)
             End If
             BtnEnable()
             Form_Chart.ToolToolStripMenuItem.Enabled = True
@@ -501,13 +493,10 @@ Partial Public Class Form_MEAS
     End Sub
 
     Private Sub OutputDate()
-        Dim str_data() As String = {"", ""}
         Dim Timer_now As Date = Date.Now
-        str_data(0) = Timer_now.ValueToString("yyyy-MM-dd")
-        OutputData.OutputStreamLine("DATE," & str_data(0))
+        OutputData.OutputStreamLine("DATE," & Timer_now.ValueToString("yyyy-MM-dd"))
         ' HH gives a 24-hour clock.
-        str_data(1) = Timer_now.ValueToString("HH:mm:ss")
-        OutputData.OutputStreamLine("TIME," & str_data(1))
+        OutputData.OutputStreamLine("TIME," & Timer_now.ValueToString("HH:mm:ss"))
     End Sub
 
     Private Sub OutputSetting()

@@ -342,10 +342,9 @@ Public Class Form_Main
     Private Function RS_Open() As Boolean
         Dim tmpport As String
         Dim tmpspeed As Integer
-        Dim tmpthread As Boolean
 
         tmpport = Cbx_RS_port.Text
-        tmpspeed = StringToInteger(Cbx_RS_speed.Text, tmpthread)
+        tmpspeed = StringToInteger(Cbx_RS_speed.Text)
 
         RS_Open = SerialPort_Open(tmpport, tmpspeed)
 

@@ -75,13 +75,12 @@ Partial Public Class Form_Setting
         ' Radio buttons are set from ch even when the query fails. An empty ch unchecks all four.
         Dim ret As Boolean = Form_MEAS.GetChannel(ch)
 
-        ' Setting Checked raises CheckedChanged, so checking the instrument's channel here runs
-        ' Rbtn_CheckedChanged, which sets that channel again and reloads its settings. A reply
-        ' other than "1" to "4" leaves all four buttons unchecked.
-        Rbtn_CH1.Checked = If(ch = CStr(1), True, False)
-        Rbtn_CH2.Checked = If(ch = CStr(2), True, False)
-        Rbtn_CH3.Checked = If(ch = CStr(3), True, False)
-        Rbtn_CH4.Checked = If(ch = CStr(4), True, False)
+        ' The caller detaches the CheckedChanged handlers, so checking the instrument's channel here
+        ' sends nothing. A reply other than "1" to "4" leaves all four buttons unchecked.
+        Rbtn_CH1.Checked = (ch = "1")
+        Rbtn_CH2.Checked = (ch = "2")
+        Rbtn_CH3.Checked = (ch = "3")
+        Rbtn_CH4.Checked = (ch = "4")
         Return ret
     End Function
     ' ------------------------------------------------------------------------------
