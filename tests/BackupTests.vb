@@ -1,5 +1,5 @@
 ''' <summary>
-''' J19 and J20: Command > Backup (Form_Backup) and Command > Restore (Btn_file) with the instrument
+''' Command > Backup (Form_Backup) and Command > Restore (Btn_file) with the instrument
 ''' stand-in.
 ''' </summary>
 Public Class BackupTests
@@ -61,7 +61,7 @@ Public Class BackupTests
     End Sub
 
     <Fact>
-    Public Sub J19_J20_BackupWritesTheChosenGroups_AndRestoreReturnsTheInstrumentToThem()
+    Public Sub BackupWritesTheChosenGroups_AndRestoreReturnsTheInstrumentToThem()
         Using inst As New InstrumentPort("SM7110"), boxes As New MessageBoxes(DialogResult.OK)
             Connect(inst)
             Try

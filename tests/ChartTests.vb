@@ -4,7 +4,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports Res = SMSampleApplication.My.Resources.Resources
 
 ''' <summary>
-''' J21 (chart window) and J22 (graph settings) through Form_Chart and Form_ChartSet; J21 with a
+''' The chart window and its graph settings through Form_Chart and Form_ChartSet; the window with a
 ''' timer run of Form_MEAS on the instrument stand-in.
 ''' </summary>
 Public Class ChartTests
@@ -54,7 +54,7 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub J21_TimerRunDrawsLive_StopFreezes_StartResumes_AutoScale_SaveImage()
+    Public Sub TimerRunDrawsLive_StopFreezes_StartResumes_AutoScale_SaveImage()
         Start(Variable._MODEL.SM7110)
         MeasurementTests.Measure("SM7110", Sub(f, boxes, csv)
             f.Nud_Interval.Value = 100
@@ -118,7 +118,7 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub J22_GraphSetOkRedrawsScaleRangeColourLineTypeAndVisibility_AndTheyStayAfterARestart()
+    Public Sub GraphSetOkRedrawsScaleRangeColourLineTypeAndVisibility_AndTheyStayAfterARestart()
         Using boxes As New MessageBoxes(), dialogs As New Dialogs()
             Start(Variable._MODEL.SM7420)
             Forms.Form_Chart.Show()

@@ -4,7 +4,7 @@ Imports Res = SMSampleApplication.My.Resources.Resources
 
 ''' <summary>
 ''' Connecting to the measurement window over RS-232C, GPIB and USB, and what that window sends to
-''' the instrument (J2-J6, J10, J15-J17): the main window's Connect and Skip buttons clicked with an
+''' the instrument: the main window's Connect and Skip buttons clicked with an
 ''' instrument stand-in on a pty, the modal measurement window checked from its Shown event.
 ''' </summary>
 Public Class ConnectionTests
@@ -14,7 +14,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J2_ConnectOverRs232cShowsTheModelAndTheInstrumentsBasicSettings()
+    Public Sub ConnectOverRs232cShowsTheModelAndTheInstrumentsBasicSettings()
         Using inst As New InstrumentPort("SM7110"), boxes As New MessageBoxes(DialogResult.OK)
             Tell(inst.PortName, ":VOLT 250", ":SPEE SLOW", ":DEL 150E-3", ":RANG:AUTO OFF", ":RANG 20nA", ":AVER HOLD", ":AVER:COUN 10",
                  ":STOP:COND HIZ", ":SEQ:STAT ON", ":SEQ:NUMB 2", ":SEQ:TIME 2,1.5,2,3,4")
@@ -37,7 +37,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J3_ConnectOverGpibReachesTheInstrumentAtTheChosenAddress()
+    Public Sub ConnectOverGpibReachesTheInstrumentAtTheChosenAddress()
         Using inst As New InstrumentPort("SM7120", linkName:="GPIB0_1"), boxes As New MessageBoxes(DialogResult.OK)
             Environment.SetEnvironmentVariable("SM_GPIB_DIR", inst.Folder)
             Try
@@ -53,7 +53,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J4_ConnectOverUsbOpensTheComPortNamedInTheDeviceCaption()
+    Public Sub ConnectOverUsbOpensTheComPortNamedInTheDeviceCaption()
         Dim cwd As String = Environment.CurrentDirectory
         Using inst As New InstrumentPort("SM7110", linkName:="COM7"), boxes As New MessageBoxes(DialogResult.OK)
             Dim devices As String = Path.Combine(inst.Folder, "devices.txt")
@@ -74,7 +74,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J5_ConnectToAMeasuringInstrumentAsksAndYesStopsIt()
+    Public Sub ConnectToAMeasuringInstrumentAsksAndYesStopsIt()
         Using inst As New InstrumentPort(), boxes As New MessageBoxes(DialogResult.Yes)
             Tell(inst.PortName, ":STAR")
             Using main As Form_Main = MainOn(inst.PortName)
@@ -85,7 +85,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J6_SkipOpensTheWindowOfflineWithStartAndTheInstrumentMenusDisabled()
+    Public Sub SkipOpensTheWindowOfflineWithStartAndTheInstrumentMenusDisabled()
         Using boxes As New MessageBoxes(DialogResult.OK), main As Form_Main = MainOn(Nothing)
             Assert.True(Connect(main.Btn_Skip, Sub(m)
                 Assert.Equal(Variable._MODEL.OHTER, CType(Variable.Model, Variable._MODEL))
@@ -98,7 +98,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J10_EachBasicSettingChangedInTheWindowReachesTheInstrument()
+    Public Sub EachBasicSettingChangedInTheWindowReachesTheInstrument()
         Using inst As New InstrumentPort(), boxes As New MessageBoxes(DialogResult.OK), main As Form_Main = MainOn(inst.PortName)
             Assert.True(Connect(main.Btn_LCR, Sub(m)
                 boxes.Texts.Clear()
@@ -127,7 +127,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J15_SendArbitraryCommandShowsAQueryReplyAndSendsASetting()
+    Public Sub SendArbitraryCommandShowsAQueryReplyAndSendsASetting()
         Using inst As New InstrumentPort(), boxes As New MessageBoxes(DialogResult.OK), main As Form_Main = MainOn(inst.PortName)
             Assert.True(Connect(main.Btn_LCR, Sub(m)
                 Dim comm As Form_Comm = Forms.Form_Comm
@@ -149,7 +149,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J16_MonitorTogglesTheDisplayModeAndClearEmptiesTheMonitorBoxes()
+    Public Sub MonitorTogglesTheDisplayModeAndClearEmptiesTheMonitorBoxes()
         Using inst As New InstrumentPort(), boxes As New MessageBoxes(DialogResult.OK), main As Form_Main = MainOn(inst.PortName)
             Assert.True(Connect(main.Btn_LCR, Sub(m)
                 m.Btn_Moni.PerformClick()
@@ -165,7 +165,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub J17_Sm7420ChannelsShowTheirOwnSettingsAndSyncAllSendsTheShownOnesToEvery()
+    Public Sub Sm7420ChannelsShowTheirOwnSettingsAndSyncAllSendsTheShownOnesToEvery()
         Using inst As New InstrumentPort("SM7420"), boxes As New MessageBoxes(DialogResult.Yes), main As Form_Main = MainOn(inst.PortName)
             Assert.True(Connect(main.Btn_LCR, Sub(m)
                 Assert.True(m.Gbx_Channel.Enabled)

@@ -7,7 +7,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub J1_MainWindowListsPortsFromWmiAndUpdateScansAgain()
+    Public Sub MainWindowListsPortsFromWmiAndUpdateScansAgain()
         Dim devices As String = Path.GetTempFileName()
         File.WriteAllText(devices, "USB\VID_108F&PID_0001\1" & vbTab & "BRILAVEL USB Serial Port (COM7)" & vbTab & _
                           "{4D36E978-E325-11CE-BFC1-08002BE10318}" & vbTab & "BRILAVEL E.E. CORPORATION" & vbTab & "BrilavelUsbCdc" & vbLf)

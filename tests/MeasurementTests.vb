@@ -2,8 +2,8 @@ Imports System.Data
 Imports Res = SMSampleApplication.My.Resources.Resources
 
 ''' <summary>
-''' Timer and Enter-key measurements and their CSV output (J11, J12), the Excel output's error path
-''' (J14): Form_MEAS connected over RS-232C to an instrument stand-in, driven through its buttons.
+''' Timer and Enter-key measurements and their CSV output, the Excel output's error path:
+''' Form_MEAS connected over RS-232C to an instrument stand-in, driven through its buttons.
 ''' </summary>
 Public Class MeasurementTests
 
@@ -12,7 +12,7 @@ Public Class MeasurementTests
     End Sub
 
     <Fact>
-    Public Sub J11_TimerRunWritesTheCsvDrawsAndPutsTriggerAndSweepBack()
+    Public Sub TimerRunWritesTheCsvDrawsAndPutsTriggerAndSweepBack()
         Measure("SM7110", Sub(f, boxes, csv)
                               f.Cbx_mode.SelectedIndex = 1
                               f.Nud_Volt.Value = 500
@@ -51,7 +51,7 @@ Public Class MeasurementTests
     End Sub
 
     <Fact>
-    Public Sub J12_EachEnterTakesOneReadingAndTheWindowClosesAtN()
+    Public Sub EachEnterTakesOneReadingAndTheWindowClosesAtN()
         Measure("SM7110", Sub(f, boxes, csv)
                               f.Nud_Volt.Value = 500
                               f.SetParameter({":CONT:STAT", "ON"})
@@ -84,7 +84,7 @@ Public Class MeasurementTests
     End Sub
 
     <Fact>
-    Public Sub J14_ExcelOutputFailsWithErrExcelThenAbortMeas()
+    Public Sub ExcelOutputFailsWithErrExcelThenAbortMeas()
         Measure("SM7110", Sub(f, boxes, csv)
                               f.Rbtn_excelnew.Checked = True
                               f.Rbtn_Timer.Checked = True

@@ -5,7 +5,7 @@ Imports AppResources = SMSampleApplication.My.Resources.Resources
 Imports AppSettings = SMSampleApplication.My.MySettings
 
 ''' <summary>
-''' J7 options (language, self-calibration check), J8 version dialog, J9 PDF manual. Each test puts
+''' Options (language, self-calibration check), the version dialog, the PDF manual. Each test puts
 ''' back the stored language and check, saved, and the thread's cultures.
 ''' </summary>
 Public Class OptionTests
@@ -47,7 +47,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J7_OkWithAnotherLanguageIsAnnouncedAndStored_TheNextStartUsesIt()
+    Public Sub OkWithAnotherLanguageIsAnnouncedAndStored_TheNextStartUsesIt()
         AppSettings.Default.Language = "en-US"
         Using boxes As New MessageBoxes(DialogResult.OK), main As New Form_Main()
             main.Show()
@@ -88,7 +88,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J7_SelfCalibrationCheckDecidesWhetherStartAsks_NoKeepsItOn_YesTurnsItOff()
+    Public Sub SelfCalibrationCheckDecidesWhetherStartAsks_NoKeepsItOn_YesTurnsItOff()
         Using inst As New InstrumentPort(), boxes As New MessageBoxes(DialogResult.No), main As New Form_Main()
             Assert.True(SerialPort_Open(inst.PortName, 9600))
             Try
@@ -135,7 +135,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J8_VersionShowsTheProgramVersionAndCopyright()
+    Public Sub VersionShowsTheProgramVersionAndCopyright()
         Dim shown As String() = Nothing
         Using main As New Form_Main()
             main.Show()
@@ -159,7 +159,7 @@ Public Class OptionTests
     ''' an executable file, so the name shows which manual the program chose.
     ''' </summary>
     <Fact>
-    Public Sub J9_PdfManualOpensTheManualOfTheLanguage_AMissingFileGivesTheError()
+    Public Sub PdfManualOpensTheManualOfTheLanguage_AMissingFileGivesTheError()
         Dim folder As String = Path.Combine(Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath), "Resource")
         Dim opened As String = Path.Combine(folder, "opened")
         Dim manuals As String() = {Path.Combine(folder, "SM_Sample_Application_Manual_JA.pdf"), Path.Combine(folder, "SM_Sample_Application_Manual_EN.pdf")}

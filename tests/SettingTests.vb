@@ -1,7 +1,7 @@
 Imports System.Runtime.ExceptionServices
 
 ''' <summary>
-''' J18: the instrument settings dialog (Form_Setting) with the instrument stand-in.
+''' The instrument settings dialog (Form_Setting) with the instrument stand-in.
 ''' </summary>
 Public Class SettingTests
 
@@ -45,7 +45,7 @@ Public Class SettingTests
     End Sub
 
     <Fact>
-    Public Sub J18_SettingsDialogReadsAndSendsEachTabPerChannel()
+    Public Sub SettingsDialogReadsAndSendsEachTabPerChannel()
         Using inst As New InstrumentPort("SM7420"), boxes As New MessageBoxes(DialogResult.Yes)
             Connect(inst, Variable._MODEL.SM7420)
             Try

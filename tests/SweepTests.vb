@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Res = SMSampleApplication.My.Resources.Resources
 
 ''' <summary>
-''' J13 (sweep measurement) and J23 (sweep list window), through Form_MEAS and Form_ChartList with the
+''' The sweep measurement and the sweep list window, through Form_MEAS and Form_ChartList with the
 ''' instrument stand-in.
 ''' </summary>
 Public Class SweepTests
@@ -24,7 +24,7 @@ Public Class SweepTests
     End Sub
 
     <Fact>
-    Public Sub J13_SweepStepsUpAndBackForEachRepeat_IntoCsvAndChart()
+    Public Sub SweepStepsUpAndBackForEachRepeat_IntoCsvAndChart()
         Using inst As New InstrumentPort("SM7110", "1E+9"), boxes As New MessageBoxes()
             Dim f As Form_MEAS = Open(inst)
             Try
@@ -110,7 +110,7 @@ Public Class SweepTests
     End Sub
 
     <Fact>
-    Public Sub J23_ListWindowBuildsEditsAndKeepsTheList_LimitFillsTheBand()
+    Public Sub ListWindowBuildsEditsAndKeepsTheList_LimitFillsTheBand()
         Dim l As Form_ChartList = Forms.Form_ChartList
         l.Show()
         l.AutoSetup_Tab.SelectedIndex = 0
